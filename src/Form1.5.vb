@@ -1,0 +1,487 @@
+Imports System.Drawing.Printing
+
+Partial Public Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Dim teishiFlug As Boolean
+    Dim insatuMaisuu As Short
+    Dim Start_print_N As Short
+    Dim isPrint As Boolean
+    Dim count As Integer
+
+    Friend WithEvents ComboBox1 As System.Windows.Forms.ComboBox
+    Friend WithEvents RadioButton7 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton6 As System.Windows.Forms.RadioButton
+    Friend WithEvents TextBox4 As System.Windows.Forms.TextBox
+
+    ''' <summary>
+    ''' Draws one page per call. It finds the row i that anchors this page, then lays out the photos
+    ''' for the checked layout and adds the footer text. RadioButton9 is tested first, so it takes
+    ''' precedence if several layouts are checked.
+    ''' </summary>
+    Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
+
+        Dim i As Short
+        Dim j As Integer
+
+        ''印刷領域の原点（0,0）を印刷が可能となる位置に移動
+        Dim ps As PageSettings = PrintDocument1.DefaultPageSettings
+
+        ' isPrint tells a real print from a preview. Each branch moves the origin so the fixed
+        ' coordinates below land in the same place on paper as in the preview.
+        If isPrint Then
+            '実機印刷の場合は指定なされない場合（マージン無視）
+            If PrintDocument1.OriginAtMargins Then
+                '印刷原点をユーザー設定値にあわせる
+                e.Graphics.TranslateTransform(ps.Margins.Left * -1, ps.Margins.Top * -1)
+            Else
+                'プリンタのリジッドエリアの左上座標分原点を移動
+                e.Graphics.TranslateTransform(ps.HardMarginX * -1, ps.HardMarginY * -1)
+            End If
+        Else
+            'プリントプレビューの場合はマージンが常に反映される
+            If PrintDocument1.OriginAtMargins Then
+                'プリンタの印刷原点とマージンが反映されるプレビュー設定の差異をなくす
+                e.Graphics.TranslateTransform((ps.Margins.Left - ps.HardMarginX) * -1, (ps.Margins.Top - ps.HardMarginY) * -1)
+            End If
+        End If
+        ps = Nothing
+        ' Static keeps the page number across PrintPage calls. It is reset only when the last page
+        ' is printed.
+        Static intPageNo As Integer
+
+        intPageNo += 1
+        'この部分でページの数を設定
+        Dim nowPage As Short
+        ' Rounds the start number up to a whole page of toriSuu slots. For example, Start_print_N
+        ' 5 with toriSuu 4 gives Ceiling(1.25) * 4 = 8. Start_print_N must be at least 1, or the
+        ' integer division below divides by zero and the Catch shows the message.
+        nowPage = CShort(Math.Ceiling(CDbl(Start_print_N / toriSuu)) * toriSuu)
+
+        ' Only rows with a non-zero number in column 2 are counted, and tmpMax1 keeps the highest
+        ' number. Every column 2 entry must convert with CInt or the page fails.
+        Dim tmp As Integer = 0
+        Dim tmpMax1 As Integer = 0
+        ' 配列の各行の添字に対して繰り返す
+        For j = 0 To UBound(strGazo_list, 2)
+            ' 配列の各要素に対して繰り返す
+            If CInt(strGazo_list(2, j)) <> 0 Then
+                tmp = tmp + 1
+            End If
+            If tmpMax1 < CInt(strGazo_list(2, j)) Then
+                tmpMax1 = CInt(strGazo_list(2, j))
+            End If
+        Next j
+
+        Dim temp_yun1 As Short
+
+        Dim Amariho1 As Short
+        ' Splits the numbered photos into full pages and a remainder. For example, tmp 10 with
+        ' nowPage 4 gives 2 full pages and 2 photos left over.
+        temp_yun1 = CShort(tmp \ nowPage)
+        Amariho1 = CShort(tmp Mod nowPage)
+
+        ' count grows by nowPage on every page. On page 1 with nowPage 4 it is 4, and i becomes
+        ' the row whose number (column 2) is 4, which is the last photo of that page. If no row
+        ' holds that number, i stays 0.
+        count = count + nowPage
+        For j = 0 To UBound(strGazo_list, 2)
+            If intPageNo <= temp_yun1 Then
+                If count = CInt(strGazo_list(2, j)) Then i = CShort(j) : Exit For
+            Else
+                ' After the full pages, a leftover page is anchored on the row holding the highest
+                ' number. The search runs from the end, so the last such row wins.
+                If Amariho1 > 0 Then
+                    For jj As Integer = UBound(strGazo_list, 2) To 0 Step -1
+                        If CInt(strGazo_list(2, jj)) = tmpMax1 Then i = CShort(jj) : Exit For
+                    Next jj
+                    Exit For
+                End If
+            End If
+        Next j
+
+        ' Every coordinate is multiplied by sinKakudai, so at 1 the layout is drawn at its fixed
+        ' size. The TrackBar inset is taken off each side, so a photo shrinks by twice that value
+        ' in width and height.
+        sinKakudai = 1
+        '何番目の画像か？
+        '画像に付加する余白
+        intSize = CShort(TrackBar2.Value)
+
+        'この部分で印刷
+        Dim fo As New Font("MS UI Gothic", 9)
+        Dim brush1 As New SolidBrush(Color.DarkBlue)
+        ' y1 is the footer line for the 2-up and 8-up pages; y2 is the footer line for the single
+        ' sheet, 1-up and 4-up pages.
+        Dim y1 As Integer = 1137
+        Dim y2 As Integer = 791
+
+        Try
+            ''''用紙設定を取得する
+            If RadioButton9.Checked = True Then
+                Dim x1 As Integer = CInt(PrintDocument1.DefaultPageSettings.HardMarginX)
+                Dim y2_ As Integer = CInt(PrintDocument1.DefaultPageSettings.HardMarginY)
+                Dim w As Integer = CInt(PrintDocument1.DefaultPageSettings.PrintableArea.Width)
+                Dim h As Integer = CInt(PrintDocument1.DefaultPageSettings.PrintableArea.Height)
+                '次に画像の大きさ（Orijinarサイズ）
+                Dim gX As Single = CInt(strGazo_list(5, i)) / 2.088
+                ' These factors map the one-up measurements onto the 500 by 350 single sheet: 1044
+                ' / 2.088 = 500 and 768 / 2.194 ≈ 350.
+                Dim gY As Single = CInt(strGazo_list(6, i)) / 2.194
+                '次に画像の大きさ（作成サイズ）
+                Dim w1 As Single = CInt(strGazo_list(3, i)) / 2.088
+                Dim h1 As Single = CInt(strGazo_list(4, i)) / 2.194
+
+                ' A missing file only skips the photo; the frame, file name and footer text are
+                ' still drawn.
+                If System.IO.File.Exists(d_Path + "\" + (strGazo_list(0, i))) = False Then
+                Else
+                    Dim bmp_ As New Bitmap(d_Path + "\" + strGazo_list(0, i))
+                    ' Column 7 is parsed even when ghenkei_Flug is set, because Or evaluates both
+                    ' sides, so it must always hold a number. A value from 1.25 to 1.65 fills the
+                    ' fixed slot. Anything else, or ghenkei_Flug, uses the stored offset (columns
+                    ' 5 and 6) and size (columns 3 and 4).
+                    If ghenkei_Flug = True Or (Single.Parse(strGazo_list(7, i)) > 1.65 OrElse Single.Parse(strGazo_list(7, i)) < 1.25) Then
+
+                        e.Graphics.DrawImage(bmp_, (x1 + intSize + gX) * sinKakudai, (y2_ + intSize + gY) * sinKakudai, (w1 - intSize * 2 - (500 - h)) * sinKakudai, (h1 - intSize * 2 - (350 - w)) * sinKakudai)
+                    Else
+                        e.Graphics.DrawImage(bmp_, (x1 + intSize) * sinKakudai, (y2_ + intSize) * sinKakudai, CInt(500 - intSize * 2 - x1 * 2) * sinKakudai, (CInt(350 - intSize * 2 - y2_ * 2)) * sinKakudai)
+                    End If
+                    ' Disposing right after drawing releases the image file before the next one is
+                    ' opened.
+                    bmp_.Dispose()
+                End If
+                '枠の設定
+                'No.0
+                If waku_Name = "枠なし_99" Then
+                ElseIf waku_Name.StartsWith("w") Then
+                    ' "枠なし_99" means no frame, names starting with "w" go through getImage, and
+                    ' anything else is opened as a file path. The frame is drawn after the photo,
+                    ' over the whole slot, without the intSize inset.
+                    Dim bx_ As New Bitmap(getImage(waku_Name))
+                    ' The frame spans 500 by 350 less the hard margin on both sides.
+                    e.Graphics.DrawImage(bx_, CInt(x1) * sinKakudai, CInt(y2_) * sinKakudai, (500 - x1 * 2) * sinKakudai, (CInt(350 - y2_ * 2)) * sinKakudai)
+                    bx_.Dispose()
+                Else
+                    Dim bx_ As New Bitmap(waku_Name)
+                    e.Graphics.DrawImage(bx_, CInt(x1) * sinKakudai, CInt(y2_) * sinKakudai, (500 - x1 * 2) * sinKakudai, (CInt(350 - y2_ * 2)) * sinKakudai)
+                    bx_.Dispose()
+                End If
+                'ファイル名の印刷
+                If CheckBox1.Checked = True Then
+                    e.Graphics.DrawString(strGazo_list(0, i), fo, brush1, (x1 + intSize + gX) * sinKakudai, (y2_ + intSize + gY) * sinKakudai)
+                End If
+                '校正日付、（校正者印）
+                e.Graphics.DrawString(TextBox1.Text, fo, brush1, CInt(350) * sinKakudai, y2 * sinKakudai)
+                '固定文字
+                e.Graphics.DrawString(TextBox2.Text, fo, brush1, CInt(40) * sinKakudai, y2 * sinKakudai)
+            ElseIf RadioButton1.Checked = True Then
+
+                If System.IO.File.Exists(d_Path + "\" + (strGazo_list(0, i))) = False Then
+                Else
+                    Dim bmp_ As New Bitmap(d_Path + "\" + strGazo_list(0, i))
+                    If ghenkei_Flug = True Or (Single.Parse(strGazo_list(7, i)) > 1.65 OrElse Single.Parse(strGazo_list(7, i)) < 1.25) Then
+
+                        e.Graphics.DrawImage(bmp_, (56 + intSize + CInt(strGazo_list(5, i))) * sinKakudai, (20 + intSize + CInt(strGazo_list(6, i))) * sinKakudai, CInt(CInt(strGazo_list(3, i)) - intSize * 2) * sinKakudai, (CInt(CInt(strGazo_list(4, i)) - intSize * 2)) * sinKakudai)
+                    Else
+                        'A4サイズ=1160×820
+                        e.Graphics.DrawImage(bmp_, CInt((56 + intSize)) * sinKakudai, CInt((20 + intSize)) * sinKakudai, CInt(1044 - intSize * 2) * sinKakudai, (CInt(768 - intSize * 2)) * sinKakudai)
+                    End If
+                    bmp_.Dispose()
+                End If
+                '枠の設定	
+                'No.1
+                If waku_Name = "枠なし_99" Then
+                ElseIf waku_Name.StartsWith("w") Then
+                    Dim bx_ As New Bitmap(getImage(waku_Name))
+                    e.Graphics.DrawImage(bx_, CInt(56) * sinKakudai, CInt(20) * sinKakudai, CInt(1044) * sinKakudai, (CInt(768)) * sinKakudai)
+                    bx_.Dispose()
+                Else
+                    Dim bx_ As New Bitmap(waku_Name)
+                    e.Graphics.DrawImage(bx_, CInt(56) * sinKakudai, CInt(20) * sinKakudai, CInt(1044) * sinKakudai, (CInt(768)) * sinKakudai)
+                    bx_.Dispose()
+                End If
+
+                'ファイル名の印刷
+                If CheckBox1.Checked = True Then
+                    e.Graphics.DrawString(strGazo_list(0, i), fo, brush1, CInt(56 + intSize + CInt(strGazo_list(5, i))) * sinKakudai, CInt(20 + intSize + CInt(strGazo_list(6, i))) * sinKakudai)
+                End If
+                '枠外への印刷
+                '校正日付、（校正者印）
+                e.Graphics.DrawString(TextBox1.Text, fo, brush1, CInt(960) * sinKakudai, y2 * sinKakudai)
+                '固定文字
+                e.Graphics.DrawString(TextBox2.Text, fo, brush1, CInt(40) * sinKakudai, y2 * sinKakudai)
+                'ページ数の印刷
+                If RadioButton6.Checked = True Then
+                    e.Graphics.DrawString("-" & intPageNo & "-", fo, brush1, CInt(570) * sinKakudai, y2 * sinKakudai)
+                End If
+            ElseIf RadioButton2.Checked = True Then
+
+                Dim temp_yun As Short = f_kai2(CInt(strGazo_list(2, i)))
+
+                Dim a_temp As Short = 0
+                ' Slots are filled from the last down to the first. Slot ii takes the photo
+                ' numbered i's number minus a_temp, so with number 8 in 4-up, slot 4 gets 8, slot
+                ' 3 gets 7 and so on. a_temp only grows when a match is found, so a gap in the
+                ' numbers leaves that slot and every lower slot empty.
+                For ii As Short = temp_yun To 1 Step -1
+
+                    For j = 0 To UBound(strGazo_list, 2)
+                        ' 配列の各要素に対して繰り返す
+                        If CInt(strGazo_list(2, i)) - a_temp = CInt(strGazo_list(2, j)) Then
+                            If System.IO.File.Exists(d_Path + "\" + (strGazo_list(0, j))) = False Then
+                            Else
+                                Dim bmp_ As New Bitmap(d_Path + "\" + strGazo_list(0, j))
+                                If ghenkei_Flug = True Or (Single.Parse(strGazo_list(7, j)) > 1.65 OrElse Single.Parse(strGazo_list(7, j)) < 1.25) Then
+                                    ' The stored sizes are measured on the 1044 by 768 one-up
+                                    ' slot. 0.72 shrinks them to the 752 by 552 two-up slot (1044
+                                    ' × 0.72 ≈ 752, 768 × 0.72 ≈ 553).
+                                    e.Graphics.DrawImage(bmp_, (f_jYun2X(ii) + intSize + CInt(CDbl(strGazo_list(5, j)) * 0.72)) * sinKakudai, (f_jYun2Y(ii) + intSize + CInt(CDbl(strGazo_list(6, j)) * 0.72)) * sinKakudai, (CInt(CDbl(strGazo_list(3, j)) * 0.72) - intSize * 2) * sinKakudai, (CInt(CDbl(strGazo_list(4, j)) * 0.72) - intSize * 2) * sinKakudai)
+                                Else
+                                    e.Graphics.DrawImage(bmp_, CShort(f_jYun2X(ii) + intSize) * sinKakudai, CShort(f_jYun2Y(ii) + intSize) * sinKakudai, CInt(752 - intSize * 2) * sinKakudai, (CInt(552 - intSize * 2)) * sinKakudai)
+                                End If
+                                bmp_.Dispose()
+                            End If
+                            '枠の設定(No.2)
+                            If waku_Name = "枠なし_99" Then
+                            ElseIf waku_Name.StartsWith("w") Then
+                                Dim bx_ As New Bitmap(getImage(waku_Name))
+                                e.Graphics.DrawImage(bx_, CInt(f_jYun2X(ii)) * sinKakudai, CInt(f_jYun2Y(ii)) * sinKakudai, CInt(752) * sinKakudai, (CInt(552)) * sinKakudai)
+                                bx_.Dispose()
+                            Else
+                                Dim bx_ As New Bitmap(waku_Name)
+                                e.Graphics.DrawImage(bx_, CInt(f_jYun2X(ii)) * sinKakudai, CInt(f_jYun2Y(ii)) * sinKakudai, CInt(752) * sinKakudai, (CInt(552)) * sinKakudai)
+                                bx_.Dispose()
+                            End If
+
+                            If CheckBox1.Checked = True Then
+                                e.Graphics.DrawString(strGazo_list(0, j), fo, brush1, (f_jYun2X(ii) + intSize + CInt(CDbl(strGazo_list(5, j)) * 0.72)) * sinKakudai, (f_jYun2Y(ii) + intSize + CInt(CDbl(strGazo_list(6, j)) * 0.72)) * sinKakudai)
+                            End If
+                            a_temp = a_temp + 1
+                            ' The first row carrying the number is drawn; later rows with the same
+                            ' number are not.
+                            Exit For
+                        End If
+                    Next j            'i:元画像 j:枠の数 a_temp:余網掛けの数（ランダム配列も見る必要有）
+                Next ii
+                '*********************以下枠外への印刷
+                '校正日付、（校正者印）
+                e.Graphics.DrawString(TextBox1.Text, fo, brush1, CInt(680) * sinKakudai, y1 * sinKakudai)
+                '固定文字
+                e.Graphics.DrawString(TextBox2.Text, fo, brush1, CInt(40) * sinKakudai, y1 * sinKakudai)
+                'ページ印刷
+                If RadioButton6.Checked = True Then
+                    e.Graphics.DrawString("-" & intPageNo & "-", fo, brush1, CInt(400) * sinKakudai, y1 * sinKakudai)
+                End If
+            ElseIf RadioButton3.Checked = True Then
+
+                Dim temp_yun As Short = f_kai4(CInt(strGazo_list(2, i)))
+
+                Dim a_temp As Short = 0
+                '4面取り
+                For ii As Short = temp_yun To 1 Step -1
+
+                    For j = 0 To UBound(strGazo_list, 2)
+                        ' 配列の各要素に対して繰り返す
+                        If CInt(strGazo_list(2, i)) - a_temp = CInt(strGazo_list(2, j)) Then
+                            If System.IO.File.Exists(d_Path + "\" + (strGazo_list(0, j))) = False Then
+                            Else
+                                Dim bmp_ As New Bitmap(d_Path + "\" + strGazo_list(0, j))
+                                If ghenkei_Flug = True Or (Single.Parse(strGazo_list(7, j)) > 1.65 OrElse Single.Parse(strGazo_list(7, j)) < 1.25) Then
+                                    ' 0.494 maps the one-up measurements to the 516 by 380 four-up
+                                    ' slot (1044 × 0.494 ≈ 516, 768 × 0.494 ≈ 379).
+                                    e.Graphics.DrawImage(bmp_, (f_jYunX(ii) + intSize + CInt(CDbl(strGazo_list(5, j)) * 0.494)) * sinKakudai, (f_jYunY(ii) + intSize + CInt(CDbl(strGazo_list(6, j)) * 0.494)) * sinKakudai, (CInt(CDbl(strGazo_list(3, j)) * 0.494) - intSize * 2) * sinKakudai, (CInt(CDbl(strGazo_list(4, j)) * 0.494) - intSize * 2) * sinKakudai)
+                                Else
+                                    e.Graphics.DrawImage(bmp_, CInt(f_jYunX(ii) + intSize) * sinKakudai, CInt(f_jYunY(ii) + intSize) * sinKakudai, CInt(516 - intSize * 2) * sinKakudai, (CInt(380 - intSize * 2)) * sinKakudai)
+                                End If
+                                bmp_.Dispose()
+                            End If
+                            '枠の設定(No.3)
+                            If waku_Name = "枠なし_99" Then
+                            ElseIf waku_Name.StartsWith("w") Then
+                                Dim bx_ As New Bitmap(getImage(waku_Name))
+                                e.Graphics.DrawImage(bx_, CInt(f_jYunX(ii)) * sinKakudai, CInt(f_jYunY(ii)) * sinKakudai, CInt(516) * sinKakudai, (CInt(380)) * sinKakudai)
+                                bx_.Dispose()
+                            Else
+                                Dim bx_ As New Bitmap(waku_Name)
+                                e.Graphics.DrawImage(bx_, CInt(f_jYunX(ii)) * sinKakudai, CInt(f_jYunY(ii)) * sinKakudai, CInt(516) * sinKakudai, (CInt(380)) * sinKakudai)
+                                bx_.Dispose()
+                            End If
+
+                            If CheckBox1.Checked = True Then
+                                e.Graphics.DrawString(strGazo_list(0, j), fo, brush1, (f_jYunX(ii) + intSize + CInt(CDbl(strGazo_list(5, j)) * 0.494)) * sinKakudai, (f_jYunY(ii) + intSize + CInt(CDbl(strGazo_list(6, j)) * 0.494)) * sinKakudai)
+                            End If
+                            a_temp = a_temp + 1
+                            Exit For
+                        End If
+                    Next j
+                Next ii
+
+                '*********************以下枠外への印刷
+                '校正日付、（校正者印）
+                e.Graphics.DrawString(TextBox1.Text, fo, brush1, CInt(960) * sinKakudai, y2 * sinKakudai)
+                '固定文字
+                e.Graphics.DrawString(TextBox2.Text, fo, brush1, CInt(40) * sinKakudai, y2 * sinKakudai)
+                'ページ印刷
+                If RadioButton6.Checked = True Then
+                    e.Graphics.DrawString("-" & intPageNo & "-", fo, brush1, CInt(570) * sinKakudai, y2 * sinKakudai)
+                End If
+            ElseIf RadioButton4.Checked = True Then
+
+                Dim temp_yun As Short = f_kai8(CInt(strGazo_list(2, i)))
+
+                Dim a_temp As Short = 0
+                '8面取り
+                For ii As Short = temp_yun To 1 Step -1
+
+                    For j = 0 To UBound(strGazo_list, 2)
+                        ' 配列の各要素に対して繰り返す
+                        If CInt(strGazo_list(2, i)) - a_temp = CInt(strGazo_list(2, j)) Then
+                            If System.IO.File.Exists(d_Path + "\" + (strGazo_list(0, j))) = False Then
+                            Else
+                                Dim bmp_ As New Bitmap(d_Path + "\" + strGazo_list(0, j))
+                                If ghenkei_Flug = True Or (Single.Parse(strGazo_list(7, j)) > 1.65 OrElse Single.Parse(strGazo_list(7, j)) < 1.25) Then
+                                    ' 0.354 maps the one-up measurements to the 368 by 272
+                                    ' eight-up slot (768 × 0.354 ≈ 272).
+                                    e.Graphics.DrawImage(bmp_, (f_jYun8X(ii) + intSize + CInt(CDbl(strGazo_list(5, j)) * 0.354)) * sinKakudai, (f_jYun8Y(ii) + intSize + CInt(CDbl(strGazo_list(6, j)) * 0.354)) * sinKakudai, (CInt(CDbl(strGazo_list(3, j)) * 0.354) - intSize * 2) * sinKakudai, (CInt(CDbl(strGazo_list(4, j)) * 0.354) - intSize * 2) * sinKakudai)
+                                Else
+                                    e.Graphics.DrawImage(bmp_, CInt(f_jYun8X(ii) + intSize) * sinKakudai, CInt(f_jYun8Y(ii) + intSize) * sinKakudai, CInt(368 - intSize * 2) * sinKakudai, (CInt(272 - intSize * 2)) * sinKakudai)
+                                End If
+                                bmp_.Dispose()
+                            End If
+                            '枠の設定(No.3)
+                            If waku_Name = "枠なし_99" Then
+                            ElseIf waku_Name.StartsWith("w") Then
+                                Dim bx_ As New Bitmap(getImage(waku_Name))
+                                e.Graphics.DrawImage(bx_, CInt(f_jYun8X(ii)) * sinKakudai, CInt(f_jYun8Y(ii)) * sinKakudai, CInt(368) * sinKakudai, (CInt(272)) * sinKakudai)
+                                bx_.Dispose()
+                            Else
+                                Dim bx_ As New Bitmap(waku_Name)
+                                e.Graphics.DrawImage(bx_, CInt(f_jYun8X(ii)) * sinKakudai, CInt(f_jYun8Y(ii)) * sinKakudai, CInt(368) * sinKakudai, (CInt(272)) * sinKakudai)
+                                bx_.Dispose()
+                            End If
+
+                            If CheckBox1.Checked = True Then
+                                e.Graphics.DrawString(strGazo_list(0, j), fo, brush1, (f_jYun8X(ii) + intSize + CInt(CDbl(strGazo_list(5, j)) * 0.353)) * sinKakudai, (f_jYun8Y(ii) + intSize + CInt(CDbl(strGazo_list(6, j)) * 0.353)) * sinKakudai)
+                            End If
+                            a_temp = a_temp + 1
+
+                            Exit For
+                        End If
+                    Next j
+                Next ii
+
+                '*********************以下枠外への印刷
+                '校正日付、（校正者印）
+                e.Graphics.DrawString(TextBox1.Text, fo, brush1, CInt(680) * sinKakudai, y1 * sinKakudai)
+                '固定文字
+                e.Graphics.DrawString(TextBox2.Text, fo, brush1, CInt(40) * sinKakudai, y1 * sinKakudai)
+                'ページ印刷
+                If RadioButton6.Checked = True Then
+                    e.Graphics.DrawString("-" & intPageNo & "-", fo, brush1, CInt(400) * sinKakudai, y1 * sinKakudai)
+                End If
+            End If
+
+            fo.Dispose()
+            brush1.Dispose()
+
+            ' Resetting the static page number and count lets the next print job start again at
+            ' page 1.
+            If intPageNo < insatuMaisuu Then
+                e.HasMorePages = True
+            Else
+                e.HasMorePages = False
+                intPageNo = 0
+                count = 0
+            End If
+        Catch ex As Exception
+            MessageBox.Show(Err.Description)
+        End Try
+
+    End Sub
+
+
+    Private Sub CheckBox1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox1.CheckedChanged
+        s_GazouHyoji(insatuGazo_No)
+    End Sub
+    Private Sub RadioButton7_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton7.CheckedChanged
+        ' TextBox4 can only be edited while RadioButton7 is checked.
+        If RadioButton7.Checked = True Then
+            TextBox4.Enabled = True
+        Else
+            TextBox4.Enabled = False
+        End If
+    End Sub
+
+    Private Sub 自動閲覧スタートToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 自動閲覧スタートToolStripMenuItem.Click
+        Dim i As Short
+
+        ' With an image number below 1 there is nothing to show, so the slideshow does not start.
+        If insatuGazo_No < 1 Then Exit Sub
+        ' Clears any stop left from an earlier click so that this run is not ended at once.
+        teishiFlug = False
+
+        Call s_GazouHyoji(f_oKuri("bb"))
+        For i = 0 To UBound(strGazo_list, 2)
+            ' The slideshow runs on the UI thread. DoEvents lets the stop menu click set
+            ' teishiFlug between frames, so a stop takes effect only after the current pause of up
+            ' to 3 s.
+            Application.DoEvents()
+            If teishiFlug = True Then
+                teishiFlug = False
+
+                Exit Sub
+            End If
+            Call s_SumnailSakujyo()
+            ' The slideshow ends when insatuGazo_No is on the same page as tmpMax. For example,
+            ' with toriSuu 4 and tmpMax 10 that is page 3, numbers 9 to 12.
+            If Math.Ceiling(insatuGazo_No / toriSuu) = Math.Ceiling(tmpMax / toriSuu) Then
+                Exit Sub
+            Else
+                Application.DoEvents()
+                If ToolStripComboBox1.Text = "閲覧時間(早)" Then
+                    System.Threading.Thread.Sleep(500)
+                ElseIf ToolStripComboBox1.Text = "閲覧時間(遅い)" Then
+                    System.Threading.Thread.Sleep(3000)
+                Else
+                    ' Any other text in the combo box gives the middle pause of 1.5 s.
+                    System.Threading.Thread.Sleep(1500)
+                End If
+            End If
+            Call s_GazouHyoji(f_oKuri("f"))
+        Next i
+    End Sub
+    Private Sub 停止ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 停止ToolStripMenuItem.Click
+        teishiFlug = True
+    End Sub
+    Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox1.SelectedIndexChanged
+        ' Colour is only requested when the printer in PrinterSettings supports it. Otherwise the
+        ' text says so and monochrome is forced.
+        If ComboBox1.Text = "カラー印刷" Then
+            'カラー印刷許可
+            If PrintDocument1.PrinterSettings.SupportsColor = True Then
+                PrintDocument1.DefaultPageSettings.Color = True
+            Else
+                ComboBox1.Text = "カラー印刷できません"
+                PrintDocument1.DefaultPageSettings.Color = False
+            End If
+        ElseIf ComboBox1.Text = "白黒印刷" Then
+            '黒印刷許可
+            PrintDocument1.DefaultPageSettings.Color = False
+        End If
+    End Sub
+
+    Private Sub CheckBox2_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox2.CheckedChanged
+        ' Height 75 shows the frame panel and 0 hides it; the caption names the next action.
+        If CheckBox2.Checked = True Then
+            Panel5.Height = 75
+            CheckBox2.Text = "額閉る"
+            Call s_wakuhyoji()
+            Call s_Wakumark()
+        Else
+            Panel5.Height = 0
+            CheckBox2.Text = "額表示"
+        End If
+    End Sub
+
+End Class
