@@ -451,6 +451,26 @@ Partial Public Class Form1
 
     End Sub
 
+    Private Sub RadioButton9_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton9.CheckedChanged
+        If RadioButton9.Checked = True Then
+            S_youshi()
+            s_Haichisample()
+            Label8.Text = "用紙サイズ：L判"
+            toriSuu = 1
+            CheckBox4.Checked = False
+            CheckBox4.Text = "自動変更"
+            Panel1.AutoScroll = False
+            s_formResize()
+
+            If insatuGazo_No < 1 And tmpMax < 1 Then
+                Call s_insatuCler()
+            Else
+                s_GazouHyoji(f_oKuri("bb"))
+                s_SumnailSakujyo()
+            End If
+        End If
+    End Sub
+
     Private Sub s_Haichisample()
         Dim g As Graphics
         With PictureBox4

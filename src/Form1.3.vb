@@ -6,7 +6,7 @@ Partial Public Class Form1
 
     Public d_Path As String  '表示・印刷ボタン押下数データパス
     Private startFlug As Boolean  '初期起動フラグ
-    Public waku_Name As String
+    Public waku_Name As String = "枠なし_99"
     Private ghenkei_Flug As Boolean
     Public GazosaveName As String '各種データ非表示ボタン押下時に本文ファイル名
 
@@ -107,7 +107,7 @@ Partial Public Class Form1
                 mojiTop = CInt(strGazo_list(4, gazo_No)) / 2.194
 
                 If File.Exists(d_Path & "\" & strGazo_list(0, gazo_No)) Then
-                    Dim gazoPass As New Bitmap(d_Path & "\" & strGazo_list(0, gazo_No))
+                    Dim gazoPass As New Bitmap(IO.Path.Combine(d_Path, strGazo_list(0, gazo_No)))
                     ' Stored position and size (rows 3 to 6) are used when ghenkei_Flug is set or
                     ' row 7 lies outside 1.25 to 1.65. Otherwise the photo fills the cell.
                     ' Single.Parse follows the current culture and throws on non-numeric text.
@@ -142,7 +142,7 @@ Partial Public Class Form1
 
             ElseIf RadioButton1.Checked Then
                 If File.Exists(d_Path & "\" & strGazo_list(0, gazo_No)) Then
-                    Dim gazoPass As New Bitmap(d_Path & "\" & strGazo_list(0, gazo_No))
+                    Dim gazoPass As New Bitmap(IO.Path.Combine(d_Path, strGazo_list(0, gazo_No)))
                     If ghenkei_Flug = True Or (Single.Parse(strGazo_list(7, gazo_No)) > 1.65 OrElse Single.Parse(strGazo_list(7, gazo_No)) < 1.25) Then
                         gra.DrawImage(gazoPass, (56 + intSize + CInt(strGazo_list(5, gazo_No))) * sinKakudai, (20 + intSize + CInt(strGazo_list(6, gazo_No))) * sinKakudai, (CInt(strGazo_list(3, gazo_No)) - intSize * 2) * sinKakudai, (CInt(strGazo_list(4, gazo_No)) - intSize * 2) * sinKakudai)
                     Else
@@ -186,7 +186,7 @@ Partial Public Class Form1
                         ' the next lower slot searches for that same number.
                         If CInt(strGazo_list(2, gazo_No)) - sabun = CInt(strGazo_list(2, o)) Then
                             If File.Exists(d_Path & "\" & strGazo_list(0, o)) Then
-                                Dim gazoPass As New Bitmap(d_Path & "\" & strGazo_list(0, o))
+                                Dim gazoPass As New Bitmap(IO.Path.Combine(d_Path, strGazo_list(0, o)))
                                 If ghenkei_Flug = True Or (Single.Parse(strGazo_list(7, o)) > 1.65 OrElse Single.Parse(strGazo_list(7, o)) < 1.25) Then
                                     ' 0.72 scales one-per-page values to the 752 x 552 cell: 1044
                                     ' * 0.72 is about 752, and 768 * 0.72 is about 552. 0.494
@@ -231,7 +231,7 @@ Partial Public Class Form1
                     For o As Integer = 0 To UBound(strGazo_list, 2)
                         If CInt(strGazo_list(2, gazo_No)) - sabun = CInt(strGazo_list(2, o)) Then
                             If File.Exists(d_Path & "\" & strGazo_list(0, o)) Then
-                                Dim gazoPass As New Bitmap(d_Path & "\" & strGazo_list(0, o))
+                                Dim gazoPass As New Bitmap(IO.Path.Combine(d_Path, strGazo_list(0, o)))
                                 If ghenkei_Flug = True Or (Single.Parse(strGazo_list(7, o)) > 1.65 OrElse Single.Parse(strGazo_list(7, o)) < 1.25) Then
                                     gra.DrawImage(gazoPass, (f_jYunX(j2) + intSize + CInt(CDbl(strGazo_list(5, o)) * 0.494)) * sinKakudai, (f_jYunY(j2) + intSize + CInt(CDbl(strGazo_list(6, o)) * 0.494)) * sinKakudai, (CInt(CDbl(strGazo_list(3, o)) * 0.494) - intSize * 2) * sinKakudai, (CInt(CDbl(strGazo_list(4, o)) * 0.494) - intSize * 2) * sinKakudai)
                                 Else
@@ -271,7 +271,7 @@ Partial Public Class Form1
                     For o As Integer = 0 To UBound(strGazo_list, 2)
                         If CInt(strGazo_list(2, gazo_No)) - sabun = CInt(strGazo_list(2, o)) Then
                             If File.Exists(d_Path & "\" & strGazo_list(0, o)) Then
-                                Dim gazoPass As New Bitmap(d_Path & "\" & strGazo_list(0, o))
+                                Dim gazoPass As New Bitmap(IO.Path.Combine(d_Path, strGazo_list(0, o)))
                                 If ghenkei_Flug = True Or (Single.Parse(strGazo_list(7, o)) > 1.65 OrElse Single.Parse(strGazo_list(7, o)) < 1.25) Then
                                     gra.DrawImage(gazoPass, (f_jYun8X(j2) + intSize + CInt(CDbl(strGazo_list(5, o)) * 0.353)) * sinKakudai, (f_jYun8Y(j2) + intSize + CInt(CDbl(strGazo_list(6, o)) * 0.353)) * sinKakudai, (CInt(CDbl(strGazo_list(3, o)) * 0.353) - intSize * 2) * sinKakudai, (CInt(CDbl(strGazo_list(4, o)) * 0.353) - intSize * 2) * sinKakudai)
                                 Else

@@ -136,7 +136,7 @@ Partial Public Class Form1
                 ' still drawn.
                 If System.IO.File.Exists(d_Path + "\" + (strGazo_list(0, i))) = False Then
                 Else
-                    Dim bmp_ As New Bitmap(d_Path + "\" + strGazo_list(0, i))
+                    Dim bmp_ As New Bitmap(IO.Path.Combine(d_Path, strGazo_list(0, i)))
                     ' Column 7 is parsed even when ghenkei_Flug is set, because Or evaluates both
                     ' sides, so it must always hold a number. A value from 1.25 to 1.65 fills the
                     ' fixed slot. Anything else, or ghenkei_Flug, uses the stored offset (columns
@@ -179,7 +179,7 @@ Partial Public Class Form1
 
                 If System.IO.File.Exists(d_Path + "\" + (strGazo_list(0, i))) = False Then
                 Else
-                    Dim bmp_ As New Bitmap(d_Path + "\" + strGazo_list(0, i))
+                    Dim bmp_ As New Bitmap(IO.Path.Combine(d_Path, strGazo_list(0, i)))
                     If ghenkei_Flug = True Or (Single.Parse(strGazo_list(7, i)) > 1.65 OrElse Single.Parse(strGazo_list(7, i)) < 1.25) Then
 
                         e.Graphics.DrawImage(bmp_, (56 + intSize + CInt(strGazo_list(5, i))) * sinKakudai, (20 + intSize + CInt(strGazo_list(6, i))) * sinKakudai, CInt(CInt(strGazo_list(3, i)) - intSize * 2) * sinKakudai, (CInt(CInt(strGazo_list(4, i)) - intSize * 2)) * sinKakudai)
@@ -231,7 +231,7 @@ Partial Public Class Form1
                         If CInt(strGazo_list(2, i)) - a_temp = CInt(strGazo_list(2, j)) Then
                             If System.IO.File.Exists(d_Path + "\" + (strGazo_list(0, j))) = False Then
                             Else
-                                Dim bmp_ As New Bitmap(d_Path + "\" + strGazo_list(0, j))
+                                Dim bmp_ As New Bitmap(IO.Path.Combine(d_Path, strGazo_list(0, j)))
                                 If ghenkei_Flug = True Or (Single.Parse(strGazo_list(7, j)) > 1.65 OrElse Single.Parse(strGazo_list(7, j)) < 1.25) Then
                                     ' The stored sizes are measured on the 1044 by 768 one-up
                                     ' slot. 0.72 shrinks them to the 752 by 552 two-up slot (1044
@@ -286,7 +286,7 @@ Partial Public Class Form1
                         If CInt(strGazo_list(2, i)) - a_temp = CInt(strGazo_list(2, j)) Then
                             If System.IO.File.Exists(d_Path + "\" + (strGazo_list(0, j))) = False Then
                             Else
-                                Dim bmp_ As New Bitmap(d_Path + "\" + strGazo_list(0, j))
+                                Dim bmp_ As New Bitmap(IO.Path.Combine(d_Path, strGazo_list(0, j)))
                                 If ghenkei_Flug = True Or (Single.Parse(strGazo_list(7, j)) > 1.65 OrElse Single.Parse(strGazo_list(7, j)) < 1.25) Then
                                     ' 0.494 maps the one-up measurements to the 516 by 380 four-up
                                     ' slot (1044 × 0.494 ≈ 516, 768 × 0.494 ≈ 379).
@@ -339,7 +339,7 @@ Partial Public Class Form1
                         If CInt(strGazo_list(2, i)) - a_temp = CInt(strGazo_list(2, j)) Then
                             If System.IO.File.Exists(d_Path + "\" + (strGazo_list(0, j))) = False Then
                             Else
-                                Dim bmp_ As New Bitmap(d_Path + "\" + strGazo_list(0, j))
+                                Dim bmp_ As New Bitmap(IO.Path.Combine(d_Path, strGazo_list(0, j)))
                                 If ghenkei_Flug = True Or (Single.Parse(strGazo_list(7, j)) > 1.65 OrElse Single.Parse(strGazo_list(7, j)) < 1.25) Then
                                     ' 0.354 maps the one-up measurements to the 368 by 272
                                     ' eight-up slot (768 × 0.354 ≈ 272).
@@ -483,5 +483,85 @@ Partial Public Class Form1
             CheckBox2.Text = "額表示"
         End If
     End Sub
+
+#Region "額"
+    Dim waku_X As Integer '額の帯を押した X 位置
+
+    ''' <summary>
+    ''' 名前が w で始まる額の画像を My.Resources から返す
+    ''' </summary>
+    Private Function getImage(ByVal wakuMei As String) As Image
+        Return CType(My.Resources.ResourceManager.GetObject(wakuMei, My.Resources.Culture), Image)
+    End Function
+
+    ''' <summary>
+    ''' 額の帯に並ぶ名前：枠なし_99 の後にリソースの額（w で始まる名前）
+    ''' </summary>
+    Private Function f_wakuList() As List(Of String)
+        Dim wakuList As New List(Of String)
+        For Each de As System.Collections.DictionaryEntry In My.Resources.ResourceManager.GetResourceSet(Globalization.CultureInfo.CurrentUICulture, True, True)
+            If CStr(de.Key).StartsWith("w") And TypeOf de.Value Is Image Then wakuList.Add(CStr(de.Key))
+        Next
+        wakuList.Sort()
+        wakuList.Insert(0, "枠なし_99")
+        Return wakuList
+    End Function
+
+    '額の帯（PictureBox5）に 80 ピクセルごとに額を描く
+    Public Sub s_wakuhyoji()
+        Dim wakuList As List(Of String) = f_wakuList()
+        Dim g As Graphics
+        Dim fnt As New Font("MS UI Gothic", 9)
+
+        PictureBox5.Width = 80 * wakuList.Count
+        PictureBox5.Image = New Bitmap(PictureBox5.Width, PictureBox5.Height)
+        g = Graphics.FromImage(PictureBox5.Image)
+        g.DrawString("枠なし", fnt, Brushes.Black, 15, 15)
+        For i As Integer = 1 To wakuList.Count - 1
+            g.FillRectangle(Brushes.White, 80 * i + 5, 3, 70, 36)
+            g.DrawImage(getImage(wakuList(i)), 80 * i + 5, 3, 70, 36)
+            g.DrawString(wakuList(i), fnt, Brushes.Black, 80 * i + 5, 41)
+        Next
+        fnt.Dispose()
+        g.Dispose()
+    End Sub
+
+    '選んでいる額に印を付ける（再描画で消えるのでスクロールのたびに呼ぶ）
+    Public Sub s_Wakumark()
+        Dim idx As Integer = f_wakuList().IndexOf(waku_Name)
+        PictureBox5.Refresh()
+        If idx < 0 Then Exit Sub
+        Dim g As Graphics = PictureBox5.CreateGraphics()
+        Dim Mpen As New Pen(Color.Red, 2)
+        g.DrawRectangle(Mpen, 80 * idx + 2, 1, 76, 54)
+        Mpen.Dispose()
+        g.Dispose()
+    End Sub
+
+    Private Sub PictureBox5_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox5.MouseDown
+        waku_X = e.X
+    End Sub
+
+    Private Sub PictureBox5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox5.Click
+        Dim wakuList As List(Of String) = f_wakuList()
+        If waku_X \ 80 >= wakuList.Count Then Exit Sub
+        waku_Name = wakuList(waku_X \ 80)
+        s_Wakumark()
+        If insatuGazo_No > 0 Then s_GazouHyoji(insatuGazo_No)
+    End Sub
+
+    Private Sub Panel5_Scroll(ByVal sender As Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles Panel5.Scroll
+        s_Wakumark()
+    End Sub
+
+    '額の画像ファイルを選ぶ
+    Private Sub Button19_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button19.Click
+        OpenFileDialog1.FileName = ""
+        If OpenFileDialog1.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
+        waku_Name = OpenFileDialog1.FileName
+        s_Wakumark()
+        If insatuGazo_No > 0 Then s_GazouHyoji(insatuGazo_No)
+    End Sub
+#End Region
 
 End Class

@@ -10,8 +10,32 @@ Partial Public Class Form1
 
     ''画像の保存
     Public myPath As String
+    '画像編集画面（Form3）の位置と大きさ
+    Public f1_t, f1_l, f1_w, f1_h As Integer
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+    '表示中のページを画像編集画面（Form3）で開く
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        If GazosaveName = "" Then Exit Sub
+
+        CheckBox4.Checked = CheckBox6.Checked
+        '文字と切取り線を外して描き、data\gazoへ保存
+        No_hyoji = True
+        s_GazouHyoji(insatuGazo_No)
+        Dim bmp As New Bitmap(PictureBox1.Width, PictureBox1.Height)
+        PictureBox1.DrawToBitmap(bmp, New Rectangle(0, 0, PictureBox1.Width, PictureBox1.Height))
+        bmp.Save(IO.Path.Combine(myPath, "data", "gazo", GazosaveName), System.Drawing.Imaging.ImageFormat.Jpeg)
+        bmp.Dispose()
+        No_hyoji = False
+        s_GazouHyoji(insatuGazo_No)
+
+        f1_t = Me.Top
+        f1_l = Me.Left
+        f1_w = Me.Width
+        f1_h = Me.Height
+        Form3.Show()
+    End Sub
+
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click, ToolStripButton7.Click
         ' An empty GazosaveName makes the button do nothing; it also forms the default file name
         ' below.
         If GazosaveName = "" Then
@@ -64,7 +88,7 @@ Partial Public Class Form1
                     PictureBox1.DrawToBitmap(bmp, New Rectangle(0, 0, w, h))
                     ' The image goes to a fixed name in the data folder first, then is moved over
                     ' the chosen file, replacing any file already there.
-                    bmp.Save(myPath & "\data\bmp1.jpg", System.Drawing.Imaging.ImageFormat.Jpeg)
+                    bmp.Save(IO.Path.Combine(myPath, "data", "bmp1.jpg"), System.Drawing.Imaging.ImageFormat.Jpeg)
 
                     My.Computer.FileSystem.MoveFile(myPath & "\data\bmp1.jpg", SaveFileDialog1.FileName, True)
                     bmp.Dispose()

@@ -44,6 +44,10 @@ Partial Public Class Form1
     Friend WithEvents Label7 As System.Windows.Forms.Label
     Friend WithEvents Panel7 As System.Windows.Forms.Panel
 
+    Public d_Name As String         'フォルダ名
+    Public d_SakuseiTime As String  'フォルダの作成日時（保存データからは日付の文字）
+    Public openFilename As String = ""  '開いている保存データのパス（新規は空）
+
     'ファイルーオープン
 
     Private Sub ToolStripButton1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton1.Click
@@ -182,7 +186,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub Form1_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub Form1_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Dim DialogResult1 As System.Windows.Forms.DialogResult
 
         '拡大率の設定値を保存
@@ -205,7 +209,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim Gazo As String
 
         ' The data\gazo folder is found from the working directory, not from where the program
@@ -261,6 +265,41 @@ Partial Public Class Form1
 
 
         startFlug = True
+    End Sub
+
+    '保存データを開く
+    Private Sub ToolStripButton3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton3.Click
+        Form2.ShowDialog()
+    End Sub
+
+    '作業データの保存（Form2.s_Fileopenで読む形式、Shift_JIS・カンマ区切り）
+    Private Sub ToolStripButton2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton2.Click
+        Dim saidai As Integer = 0 '最大ページ数
+
+        If Gazosuu < 1 Then Exit Sub
+        Try
+            For imu As Integer = 0 To UBound(strGazo_list, 2)
+                If saidai < CInt(strGazo_list(2, imu)) Then saidai = CInt(strGazo_list(2, imu))
+            Next imu
+
+            If openFilename = "" Then
+                openFilename = myPath & "\data\" & TextBox1.Text & ".txt"
+            End If
+
+            Dim sw As New System.IO.StreamWriter(openFilename, False, System.Text.Encoding.GetEncoding("shift_jis"))
+            sw.WriteLine(d_Path & "," & toriSuu & "," & waku_Name)
+            sw.WriteLine(TrackBar2.Value & "," & saidai & "," & CheckBox1.Checked)
+            sw.WriteLine(TextBox1.Text & "," & TextBox2.Text & ",GYOJI")
+            For imu As Integer = 0 To UBound(strGazo_list, 2)
+                sw.WriteLine(strGazo_list(0, imu) & "," & strGazo_list(1, imu) & "," & strGazo_list(2, imu))
+            Next imu
+            sw.Close()
+
+            dataSaveFlug = False
+            MessageBox.Show("データを保存しました。" & Chr(13) & Chr(10) & "保存先： " & openFilename)
+        Catch ex As Exception
+            MessageBox.Show(Err.Description)
+        End Try
     End Sub
 
     Private Sub Panel2_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Panel2.MouseEnter

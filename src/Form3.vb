@@ -122,7 +122,7 @@ Public Class Form3
         Dim L_press As Integer = 0
         Dim myImage As Bitmap
         Dim myG As Graphics
-        For Each myFN As String In System.IO.Directory.GetFiles(Form1.myPath & "\gazou")
+        For Each myFN As String In System.IO.Directory.GetFiles(IO.Path.Combine(Form1.myPath, "gazou"))
 
             If F_IsImage(myFN) Then
                 ' On the first file this shrinks the array to one column, which discards any
@@ -187,6 +187,17 @@ Public Class Form3
         myG.Dispose()
 
     End Sub
+
+    ''' <summary>
+    ''' Icon取込みで選べる画像ファイル（jpeg, jpg, bmp, gif, png）ならTrue
+    ''' </summary>
+    Private Function F_IsImage(ByVal myFN As String) As Boolean
+        Select Case LCase(System.IO.Path.GetExtension(myFN))
+            Case ".jpeg", ".jpg", ".bmp", ".gif", ".png"
+                Return True
+        End Select
+        Return False
+    End Function
 
     ''' <summary>
     ''' Appends the selected icon at the last previewed position and size. Later columns are painted
@@ -707,7 +718,7 @@ Public Class Form3
             gp = Graphics.FromImage(.Image)
 
         End With
-        Dim bmp As New Bitmap(Form1.myPath & "\data\gazo\" & Form1.GazosaveName)
+        Dim bmp As New Bitmap(IO.Path.Combine(Form1.myPath, "data", "gazo", Form1.GazosaveName))
         Dim bmp2 As Image = New Bitmap(bmp, CInt(Me.zuWidth), CInt(Me.zuHeight))
         '戻る時
         If Me.gazo_brite <> 0 Then
@@ -790,7 +801,7 @@ Public Class Form3
                 Me.PictureBox1.DrawToBitmap(bmp1, New Rectangle(0, 0, wW, Hh))
                 ' The file is written to a fixed file in the data folder first and then moved over
                 ' the chosen path. An existing file at that path is replaced.
-                bmp1.Save(Form1.myPath & "\data\bmp1.jpg", System.Drawing.Imaging.ImageFormat.Jpeg)
+                bmp1.Save(IO.Path.Combine(Form1.myPath, "data", "bmp1.jpg"), System.Drawing.Imaging.ImageFormat.Jpeg)
                 My.Computer.FileSystem.MoveFile(Form1.myPath & "\data\bmp1.jpg", SaveFileDialog1.FileName, True)
 
                 bmp1.Dispose()

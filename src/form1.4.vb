@@ -30,7 +30,7 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub Form1_Resize(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Form1_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
 
         'フォームをリサイズするたびに自動ズームに
         CheckBox4.Text = "自動変更"
@@ -38,6 +38,32 @@ Partial Public Class Form1
 
         s_formResize()
 
+    End Sub
+
+    '自動変更：チェックで100%表示（スクロール）、外すと画面に合わせる
+    Private Sub CheckBox4_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox4.CheckedChanged
+        If CheckBox4.Checked Then
+            CheckBox4.Text = "100%表示"
+            Panel1.AutoScroll = True
+            TrackBar1.Value = 100
+        Else
+            CheckBox4.Text = "自動変更"
+            Panel1.AutoScroll = False
+            s_formResize()
+        End If
+    End Sub
+
+    '写真の大きさを変えない（ghenkei_Flug）
+    Private Sub CheckBox5_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox5.CheckedChanged
+        ghenkei_Flug = CheckBox5.Checked
+        If insatuGazo_No > 0 Then s_GazouHyoji(insatuGazo_No)
+    End Sub
+
+    'プリンタの選択
+    Private Sub Button17_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button17.Click
+        If PrintDialog1.ShowDialog() = DialogResult.OK Then
+            Label13.Text = PrintDocument1.PrinterSettings.PrinterName
+        End If
     End Sub
 
     Private Sub s_formResize()
@@ -430,7 +456,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub CheckBox3_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CheckBox3_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox3.CheckedChanged
         ' Ignored until startFlug is set. After that, any change jumps back to the first sheet.
         If (startFlug = False) Then
             Exit Sub
@@ -441,7 +467,7 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub Button18_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button18.Click
+    Private Sub Button18_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button18.Click, ToolStripButton4.Click
         If (Gazosuu = 0) Then
             Exit Sub
         End If
@@ -518,7 +544,7 @@ Partial Public Class Form1
             MessageBox.Show(Err.Description)
         End Try
     End Sub
-    Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
+    Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click, ToolStripButton5.Click
 
         If (Gazosuu = 0) Then
             Exit Sub
