@@ -83,7 +83,7 @@ Friend Module App
                                               If text Is Nothing OrElse Not box.Visible Then Continue For
                                               texts.Add(CStr(text.GetValue(box)))
                                               Dim buttons = box.Controls.OfType(Of Button)()
-                                              Dim pick = If(buttons.FirstOrDefault(Function(b) b.DialogResult = answer), buttons.First())
+                                              Dim pick = buttons.First(Function(b) b.DialogResult = answer OrElse b.Text = answer.ToString())
                                               pick.PerformClick()
                                           Next
                                       End Sub
@@ -100,6 +100,11 @@ Friend Module App
     ''' <summary>Calls a Private member of Form1 (or of another object).</summary>
     Friend Function Priv(ByVal target As Object, ByVal name As String, ByVal ParamArray args() As Object) As Object
         Return target.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(target, args)
+    End Function
+
+    ''' <summary>Form1's zoom (TrackBar1 is Private).</summary>
+    Friend Function TrackBar1() As TrackBar
+        Return CType(GetType(Form1).GetProperty("TrackBar1", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(F), TrackBar)
     End Function
 
     Friend Function Field(ByVal target As Object, ByVal name As String) As Object
