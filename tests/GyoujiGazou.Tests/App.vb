@@ -13,24 +13,36 @@ Imports Gyouji_Gazou
 ''' </summary>
 Friend Module App
     Friend F As Form1
-    Friend WorkDir As String
-    Friend Photos As String
     Private ReadOnly started As New Lazy(Of Boolean)(AddressOf Start)
+    Private workDirValue, photosValue As String
+
+    Friend ReadOnly Property WorkDir As String
+        Get
+            Return If(started.Value, workDirValue, Nothing)
+        End Get
+    End Property
+
+    Friend ReadOnly Property Photos As String
+        Get
+            Return If(started.Value, photosValue, Nothing)
+        End Get
+    End Property
 
     Private Function Start() As Boolean
-        WorkDir = Path.Combine(Path.GetTempPath(), "gyouji-" & Guid.NewGuid().ToString("N"))
+        Dim WorkDir As String = Path.Combine(Path.GetTempPath(), "gyouji-" & Guid.NewGuid().ToString("N"))
+        workDirValue = WorkDir
         Directory.CreateDirectory(Path.Combine(WorkDir, "data", "gazo"))
         Directory.CreateDirectory(Path.Combine(WorkDir, "gazou"))
         File.WriteAllText(Path.Combine(WorkDir, "data", "gazo", "old.jpg"), "old")
         ' Five pictures in the order that the strip shows them, and a file that is not a picture.
-        Photos = Path.Combine(WorkDir, "運動会")
-        Directory.CreateDirectory(Photos)
+        photosValue = Path.Combine(WorkDir, "運動会")
+        Directory.CreateDirectory(photosValue)
         Photo("a_land.jpg", 640, 480, Color.Red, Imaging.ImageFormat.Jpeg)
         Photo("b_port.png", 480, 640, Color.Blue, Imaging.ImageFormat.Png)
         Photo("c.bmp", 400, 300, Color.Lime, Imaging.ImageFormat.Bmp)
         Photo("d.gif", 320, 240, Color.Yellow, Imaging.ImageFormat.Gif)
         Photo("e.jpg", 800, 600, Color.Cyan, Imaging.ImageFormat.Jpeg)
-        File.WriteAllText(Path.Combine(Photos, "memo.txt"), "not a picture")
+        File.WriteAllText(Path.Combine(photosValue, "memo.txt"), "not a picture")
         Environment.CurrentDirectory = WorkDir
 
         Dim ready As New ManualResetEvent(False)
@@ -48,7 +60,7 @@ Friend Module App
     End Function
 
     Friend Function Photo(ByVal name As String, ByVal w As Integer, ByVal h As Integer, ByVal c As Color, ByVal format As Imaging.ImageFormat) As String
-        Dim file As String = Path.Combine(Photos, name)
+        Dim file As String = Path.Combine(photosValue, name)
         Using bmp As New Bitmap(w, h), g As Graphics = Graphics.FromImage(bmp)
             g.Clear(c)
             bmp.Save(file, format)
