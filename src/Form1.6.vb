@@ -32,6 +32,7 @@ Partial Public Class Form1
         f1_l = Me.Left
         f1_w = Me.Width
         f1_h = Me.Height
+        Form3.StartPosition = FormStartPosition.Manual 'Form3_Loadで決めた位置のまま
         Form3.Show()
     End Sub
 

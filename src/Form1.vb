@@ -270,6 +270,7 @@ Partial Public Class Form1
     '保存データを開く
     Private Sub ToolStripButton3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton3.Click
         Form2.ShowDialog()
+        Form2.Dispose() '次回は一覧を作り直す
     End Sub
 
     '作業データの保存（Form2.s_Fileopenで読む形式、Shift_JIS・カンマ区切り）

@@ -641,7 +641,7 @@ Partial Class Form3
         Me.ToolStripComboBox1.Items.AddRange(New Object() {"100", "95", "90", "85", "80", "75", "70", "65", "60", "55", "50"})
         Me.ToolStripComboBox1.Name = "ToolStripComboBox1"
         Me.ToolStripComboBox1.Size = New System.Drawing.Size(50, 23)
-        Me.ToolStripComboBox1.Text = "100"
+        Me.ToolStripComboBox1.ComboBox.Text = "100"
         Me.ToolStripComboBox1.ToolTipText = "Icon,文字、切り取りを行つた後には変更できなくなります。"
         '
         'ToolStripSeparator1
