@@ -119,6 +119,10 @@ Friend Module App
         Return CType(GetType(Form1).GetProperty("TrackBar1", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(F), TrackBar)
     End Function
 
+    Friend Sub SetField(ByVal target As Object, ByVal name As String, ByVal value As Object)
+        target.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).SetValue(target, value)
+    End Sub
+
     Friend Function Field(ByVal target As Object, ByVal name As String) As Object
         Return target.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(target)
     End Function

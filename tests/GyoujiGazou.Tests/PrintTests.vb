@@ -1,0 +1,97 @@
+Imports System.IO
+
+Public Class PrintTests
+
+    Private Shared Function Run(ByVal tool As String, ByVal args As String) As String
+        Dim p As Process = Process.Start(New ProcessStartInfo(tool, args) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim text As String = p.StandardOutput.ReadToEnd()
+        p.WaitForExit()
+        Return text
+    End Function
+
+    <Fact>
+    Public Sub The_toolbar_print_sends_every_sheet_to_the_printer()
+        Dim pdfDir As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
+        Dim before As String() = If(Directory.Exists(pdfDir), Directory.GetFiles(pdfDir), New String() {})
+        UI(Sub()
+               F.RadioButton3.Checked = True
+               OpenFolder(Photos)
+               F.Button4.PerformClick()
+               F.TextBox1.Text = "Sports Day"
+               F.RadioButton6.Checked = True
+               F.ComboBox1.Text = "白黒印刷"
+               Assert.False(F.PrintDocument1.DefaultPageSettings.Color)
+               F.ComboBox1.Text = "カラー印刷"
+               Assert.Equal(F.PrintDocument1.PrinterSettings.SupportsColor, F.PrintDocument1.DefaultPageSettings.Color)
+           End Sub)
+        Dim asked = Boxes(DialogResult.OK, Sub() F.ToolStripButton5.PerformClick())
+        Assert.Equal({"全ページ（2ページ)印刷します"}, asked)
+
+        ' cups-pdf writes the job into ~/PDF.
+        Dim pdf As String = Nothing
+        For i As Integer = 1 To 120
+            pdf = If(Directory.Exists(pdfDir), Directory.GetFiles(pdfDir, "*.pdf").Except(before).FirstOrDefault(), Nothing)
+            If pdf IsNot Nothing AndAlso Run("pdfinfo", """" & pdf & """").Contains("Pages:") Then Exit For
+            Threading.Thread.Sleep(500)
+        Next
+        Assert.NotNull(pdf)
+        Assert.Matches("Pages:\s+2\s", Run("pdfinfo", """" & pdf & """"))
+        Dim words As String = Run("pdftotext", """" & pdf & """ -")
+        Assert.Contains("Sports Day", words)
+        Assert.Contains("-1-", words)
+        Assert.Contains("-2-", words)
+    End Sub
+
+    <Fact>
+    Public Sub The_print_range_is_checked_before_printing()
+        UI(Sub()
+               F.RadioButton3.Checked = True
+               OpenFolder(Photos)
+               F.Button4.PerformClick()
+               F.RadioButton7.Checked = True
+               Assert.True(F.TextBox4.Enabled)
+           End Sub)
+        For Each wrong In {"x", "1", "1-x", "1-99", "0-1"}
+            UI(Sub() F.TextBox4.Text = wrong)
+            Dim told = Boxes(DialogResult.OK, Sub() Priv(F, "s_insatuSetei"))
+            Assert.Equal({"ページ番号の指定が正しくありません。再確認して入力ください。"}, told)
+            UI(Sub()
+                   Assert.True(CBool(Field(F, "insatuErr_Flug")))
+                   SetField(F, "insatuErr_Flug", False)
+               End Sub)
+        Next
+        ' Sheet 2 of two: photos 5 to 8, of which 5 is the last.
+        UI(Sub()
+               F.TextBox4.Text = "2-2"
+               Priv(F, "s_insatuSetei")
+               Assert.False(CBool(Field(F, "insatuErr_Flug")))
+               Assert.Equal({1S, 8S, 5S}, {CShort(Field(F, "insatuMaisuu")), CShort(Field(F, "Start_print_N")), CShort(Field(F, "print_N"))})
+               F.RadioButton5.Checked = True
+               Assert.False(F.TextBox4.Enabled)
+           End Sub)
+        ' The current page only: asked first; Cancel stops the print.
+        Assert.Equal({"現在表示中のページのみ印刷します"}, Boxes(DialogResult.Cancel, Sub() Priv(F, "s_insatuSetei")))
+        UI(Sub()
+               Assert.True(CBool(Field(F, "insatuErr_Flug")))
+               SetField(F, "insatuErr_Flug", False)
+               F.RadioButton6.Checked = True
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CheckBox4_shows_the_page_at_full_size_with_scrolling_and_back()
+        UI(Sub()
+               F.RadioButton2.Checked = True
+               Dim fitted As Integer = TrackBar1().Value
+               Assert.True(fitted < 100)
+               F.CheckBox4.Checked = True
+               Assert.Equal(100, TrackBar1().Value)
+               Assert.True(F.Panel1.AutoScroll)
+               Assert.Equal(840 - 5, F.PictureBox1.Width)
+               F.CheckBox4.Checked = False
+               Assert.False(F.Panel1.AutoScroll)
+               Assert.Equal(fitted, TrackBar1().Value)
+               Assert.Equal("自動変更", F.CheckBox4.Text)
+           End Sub)
+    End Sub
+End Class
