@@ -83,7 +83,7 @@ Friend Module App
 
     ''' <summary>
     ''' Runs work on the window's thread, answering each message box that it shows with the button
-    ''' of the given result; returns the texts of the boxes.
+    ''' of the given result (a box without one, with its first button); returns the texts of the boxes.
     ''' </summary>
     Friend Function Boxes(ByVal answer As DialogResult, ByVal work As Action) As List(Of String)
         Dim texts As New List(Of String)
@@ -95,7 +95,7 @@ Friend Module App
                                               If text Is Nothing OrElse Not box.Visible Then Continue For
                                               texts.Add(CStr(text.GetValue(box)))
                                               Dim buttons = box.Controls.OfType(Of Button)()
-                                              Dim pick = buttons.First(Function(b) b.DialogResult = answer OrElse b.Text = answer.ToString())
+                                              Dim pick = If(buttons.FirstOrDefault(Function(b) b.DialogResult = answer OrElse b.Text = answer.ToString()), buttons.First())
                                               pick.PerformClick()
                                           Next
                                       End Sub

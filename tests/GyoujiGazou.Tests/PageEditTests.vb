@@ -123,4 +123,52 @@ Public Class PageEditTests
         Assert.Equal({"編集した画像出力をしていませんが、よろしいでしょうか？"}, asked)
         File.Delete(icon)
     End Sub
+    <Fact>
+    Public Sub Form3_brightness_size_and_icon_deletion_follow_their_rules()
+        Dim icon As String = Path.Combine(WorkDir, "gazou", "mark.png")
+        Using bmp As New Bitmap(20, 20), g As Graphics = Graphics.FromImage(bmp)
+            g.Clear(Color.Magenta)
+            bmp.Save(icon, Imaging.ImageFormat.Png)
+        End Using
+        Dim f3 As Form3 = Nothing
+        UI(Sub()
+               OpenEditor()
+               f3 = Form3()
+               Dim middle = Function() CType(f3.PictureBox1.Image, Bitmap).GetPixel(f3.PictureBox1.Width \ 2, f3.PictureBox1.Height \ 2)
+               ' Brightness, in steps of 10.
+               f3.CheckBox5.Checked = True
+               f3.Button9.PerformClick()
+               f3.Button9.PerformClick()
+               Assert.Equal("-20", f3.Label4.Text)
+               Assert.InRange(CInt(middle().G), 200, 245)
+               f3.Button6.PerformClick()
+               f3.Button6.PerformClick()
+               Assert.True(middle().G > 245)
+               ' The picture's size follows the combo until something is placed.
+               f3.ToolStripComboBox1.Text = "50"
+               Assert.Equal(F.PictureBox1.Width \ 2, f3.PictureBox1.Width)
+               f3.ToolStripComboBox1.Text = "100"
+               Assert.Equal(F.PictureBox1.Width, f3.PictureBox1.Width)
+               f3.CheckBox2.Checked = True
+               Dim slot As Integer = Array.IndexOf(Enumerable.Range(0, f3.mySamunaile.GetLength(1)).Select(Function(i) Path.GetFileName(f3.mySamunaile(0, i))).ToArray(), "mark.png")
+               Priv(f3, "PictureBox2_MouseMove", f3.PictureBox2, Mouse(70 * slot + 5, 30))
+               Priv(f3, "PictureBox2_MouseUp", f3.PictureBox2, Mouse(70 * slot + 5, 30))
+               ClickPage(f3, 10, 10)
+           End Sub)
+        ' (Putting the old value back raises the handler again, so the message may come more than once.)
+        Assert.All(Boxes(DialogResult.OK, Sub() f3.ToolStripComboBox1.Text = "80"), Sub(m) Assert.Equal("画像切取り中のため縮小変更はできません。", m))
+        UI(Sub() Assert.Equal("100", f3.ToolStripComboBox1.Text))
+        ' An icon in use is not deleted; once all icons are cleared it is.
+        Dim told = Boxes(DialogResult.Yes, Sub() f3.ToolStripButton4.PerformClick())
+        Assert.Equal("現在、作業表示中の画像のため削除できません", told.Last())
+        Assert.True(File.Exists(icon))
+        Boxes(DialogResult.Yes, Sub() f3.Button8.PerformClick())
+        UI(Sub()
+               Assert.Equal(0, CType(Field(f3, "strIcon"), String(,)).GetUpperBound(1))
+               Priv(f3, "PictureBox2_MouseUp", f3.PictureBox2, Mouse(0, 0))
+           End Sub)
+        Boxes(DialogResult.Yes, Sub() f3.ToolStripButton4.PerformClick())
+        Assert.False(File.Exists(icon))
+        Boxes(DialogResult.Yes, Sub() f3.Close())
+    End Sub
 End Class
