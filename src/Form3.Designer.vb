@@ -401,7 +401,7 @@ Partial Class Form3
         Me.Label11.Name = "Label11"
         Me.Label11.Size = New System.Drawing.Size(11, 12)
         Me.Label11.TabIndex = 11
-        Me.Label11.Text = "0"
+        Me.Label11.Text = "1"
         '
         'Button11
         '
