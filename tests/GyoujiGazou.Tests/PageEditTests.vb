@@ -18,6 +18,23 @@ Public Class PageEditTests
         Priv(f3, "PictureBox1_MouseUp", f3.PictureBox1, Mouse(x, y))
     End Sub
 
+    ''' <summary>A 20 x 20 magenta icon in gazou\, where Form3 looks for icons.</summary>
+    Private Shared Function MakeIcon(ByVal name As String) As String
+        Dim icon As String = Path.Combine(WorkDir, "gazou", name)
+        Using bmp As New Bitmap(20, 20), g As Graphics = Graphics.FromImage(bmp)
+            g.Clear(Color.Magenta)
+            bmp.Save(icon, Imaging.ImageFormat.Png)
+        End Using
+        Return icon
+    End Function
+
+    ''' <summary>Picks an icon on Form3's strip (70 pixels a slot).</summary>
+    Private Shared Sub PickIcon(ByVal f3 As Form3, ByVal name As String)
+        Dim slot As Integer = Array.IndexOf(Enumerable.Range(0, f3.mySamunaile.GetLength(1)).Select(Function(i) Path.GetFileName(f3.mySamunaile(0, i))).ToArray(), name)
+        Priv(f3, "PictureBox2_MouseMove", f3.PictureBox2, Mouse(70 * slot + 5, 30))
+        Priv(f3, "PictureBox2_MouseUp", f3.PictureBox2, Mouse(70 * slot + 5, 30))
+    End Sub
+
     ''' <summary>Opens the page of c.bmp in the one-per-sheet layout in Form3, as Button1 does.</summary>
     Private Shared Sub OpenEditor()
         F.RadioButton1.Checked = True
@@ -62,11 +79,7 @@ Public Class PageEditTests
 
     <Fact>
     Public Sub Form3_erases_icons_and_texts_and_brings_back_the_last_erased_first()
-        Dim icon As String = Path.Combine(WorkDir, "gazou", "icon.png")
-        Using bmp As New Bitmap(20, 20), g As Graphics = Graphics.FromImage(bmp)
-            g.Clear(Color.Magenta)
-            bmp.Save(icon, Imaging.ImageFormat.Png)
-        End Using
+        Dim icon As String = MakeIcon("icon.png")
         Dim f3 As Form3 = Nothing
         UI(Sub()
                OpenEditor()
@@ -76,9 +89,7 @@ Public Class PageEditTests
 
                ' Pick the icon on the strip, then place it twice.
                f3.CheckBox2.Checked = True
-               Dim slot As Integer = Array.IndexOf(Enumerable.Range(0, f3.mySamunaile.GetLength(1)).Select(Function(i) Path.GetFileName(f3.mySamunaile(0, i))).ToArray(), "icon.png")
-               Priv(f3, "PictureBox2_MouseMove", f3.PictureBox2, Mouse(70 * slot + 5, 30))
-               Priv(f3, "PictureBox2_MouseUp", f3.PictureBox2, Mouse(70 * slot + 5, 30))
+               PickIcon(f3, "icon.png")
                ClickPage(f3, 10, 10)
                ClickPage(f3, 100, 100)
                Assert.True(Near(Color.Magenta, page(15, 15)))
@@ -123,13 +134,10 @@ Public Class PageEditTests
         Assert.Equal({"編集した画像出力をしていませんが、よろしいでしょうか？"}, asked)
         File.Delete(icon)
     End Sub
+
     <Fact>
     Public Sub Form3_brightness_size_and_icon_deletion_follow_their_rules()
-        Dim icon As String = Path.Combine(WorkDir, "gazou", "mark.png")
-        Using bmp As New Bitmap(20, 20), g As Graphics = Graphics.FromImage(bmp)
-            g.Clear(Color.Magenta)
-            bmp.Save(icon, Imaging.ImageFormat.Png)
-        End Using
+        Dim icon As String = MakeIcon("mark.png")
         Dim f3 As Form3 = Nothing
         UI(Sub()
                OpenEditor()
@@ -150,9 +158,7 @@ Public Class PageEditTests
                f3.ToolStripComboBox1.Text = "100"
                Assert.Equal(F.PictureBox1.Width, f3.PictureBox1.Width)
                f3.CheckBox2.Checked = True
-               Dim slot As Integer = Array.IndexOf(Enumerable.Range(0, f3.mySamunaile.GetLength(1)).Select(Function(i) Path.GetFileName(f3.mySamunaile(0, i))).ToArray(), "mark.png")
-               Priv(f3, "PictureBox2_MouseMove", f3.PictureBox2, Mouse(70 * slot + 5, 30))
-               Priv(f3, "PictureBox2_MouseUp", f3.PictureBox2, Mouse(70 * slot + 5, 30))
+               PickIcon(f3, "mark.png")
                ClickPage(f3, 10, 10)
            End Sub)
         ' (Putting the old value back raises the handler again, so the message may come more than once.)
