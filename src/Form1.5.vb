@@ -32,8 +32,10 @@ Partial Public Class Form1
         If isPrint Then
             ' Mono's printing places text in points while it places pictures in hundredths of an
             ' inch; working in points scaled by 0.72 puts both where the preview has them.
-            e.Graphics.PageUnit = GraphicsUnit.Point
-            e.Graphics.ScaleTransform(0.72F, 0.72F)
+            If Type.GetType("Mono.Runtime") IsNot Nothing Then
+                e.Graphics.PageUnit = GraphicsUnit.Point
+                e.Graphics.ScaleTransform(0.72F, 0.72F)
+            End If
             '実機印刷の場合は指定なされない場合（マージン無視）
             If PrintDocument1.OriginAtMargins Then
                 '印刷原点をユーザー設定値にあわせる
