@@ -154,7 +154,7 @@ Public Class PageEditTests
                Assert.True(middle().G > 245)
                ' The picture's size follows the combo until something is placed.
                f3.ToolStripComboBox1.Text = "50"
-               Assert.Equal(F.PictureBox1.Width \ 2, f3.PictureBox1.Width)
+               Assert.Equal(CInt(F.PictureBox1.Width * 0.5), f3.PictureBox1.Width)
                f3.ToolStripComboBox1.Text = "100"
                Assert.Equal(F.PictureBox1.Width, f3.PictureBox1.Width)
                f3.CheckBox2.Checked = True
