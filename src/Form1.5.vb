@@ -31,8 +31,10 @@ Partial Public Class Form1
         ' coordinates below land in the same place on paper as in the preview.
         If isPrint Then
             ' Mono's printing places text in points while it places pictures in hundredths of an
-            ' inch; working in points scaled by 0.72 puts both where the preview has them.
+            ' inch; working in points scaled by 0.72 puts both where the preview has them. Mono
+            ' hands the same Graphics to every page, so the scale is set afresh on each.
             If Type.GetType("Mono.Runtime") IsNot Nothing Then
+                e.Graphics.ResetTransform()
                 e.Graphics.PageUnit = GraphicsUnit.Point
                 e.Graphics.ScaleTransform(0.72F, 0.72F)
             End If
@@ -82,15 +84,16 @@ Partial Public Class Form1
         Dim temp_yun1 As Short
 
         Dim Amariho1 As Short
-        ' Splits the numbered photos into full pages and a remainder. For example, tmp 10 with
-        ' nowPage 4 gives 2 full pages and 2 photos left over.
-        temp_yun1 = CShort(tmp \ nowPage)
-        Amariho1 = CShort(tmp Mod nowPage)
+        ' Splits the numbered photos into full sheets of toriSuu, counted from the first printed
+        ' sheet, and a remainder. For example, tmp 10 with toriSuu 4 and nowPage 8 gives 1 full
+        ' page (sheet 2) and 2 photos left over.
+        temp_yun1 = CShort((tmp - nowPage + toriSuu) \ toriSuu)
+        Amariho1 = CShort(tmp Mod toriSuu)
 
-        ' count grows by nowPage on every page. On page 1 with nowPage 4 it is 4, and i becomes
-        ' the row whose number (column 2) is 4, which is the last photo of that page. If no row
-        ' holds that number, i stays 0.
-        count = count + nowPage
+        ' count is nowPage on the first page and grows by toriSuu on each page after it. With
+        ' nowPage 4 and toriSuu 2 it is 4, then 6, and i becomes the row whose number (column 2)
+        ' is count, which is the last photo of that page. If no row holds that number, i stays 0.
+        count = count + If(intPageNo = 1, nowPage, toriSuu)
         For j = 0 To UBound(strGazo_list, 2)
             If intPageNo <= temp_yun1 Then
                 If count = CInt(strGazo_list(2, j)) Then i = CShort(j) : Exit For

@@ -597,6 +597,8 @@ Partial Public Class Form1
             isPrint = True
             PrintDocument1.DocumentName = "行事：" & TextBox1.Text
 
+            ' The preview leaves its own controller on PrintDocument1 (Mono); printing takes the printer's.
+            PrintDocument1.PrintController = New StandardPrintController()
             PrintDocument1.Print()
 
         Catch ex As Exception
