@@ -11,8 +11,6 @@ Public Class PrintTests
 
     <Fact>
     Public Sub The_toolbar_print_sends_every_sheet_to_the_printer()
-        Dim pdfDir As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
-        Dim before As String() = If(Directory.Exists(pdfDir), Directory.GetFiles(pdfDir), New String() {})
         UI(Sub()
                F.RadioButton3.Checked = True
                OpenFolder(Photos)
@@ -24,10 +22,26 @@ Public Class PrintTests
                F.ComboBox1.Text = "カラー印刷"
                Assert.Equal(F.PrintDocument1.PrinterSettings.SupportsColor, F.PrintDocument1.DefaultPageSettings.Color)
            End Sub)
-        Dim asked = Boxes(DialogResult.OK, Sub() F.ToolStripButton5.PerformClick())
+        ' A preview leaves its own controller on the document (Mono); the print still goes to the printer.
+        UI(Sub() F.PrintDocument1.PrintController = New Drawing.Printing.PreviewPrintController())
+        Dim asked As List(Of String) = Nothing
+        Dim pdf As String = PrintedPdf(2, Sub() asked = Boxes(DialogResult.OK, Sub() F.ToolStripButton5.PerformClick()))
         Assert.Equal({"全ページ（2ページ)印刷します"}, asked)
+        Dim words As String = Run("pdftotext", """" & pdf & """ -")
+        Assert.Contains("Sports Day", words)
+        ' The page number of the last page stands where, and as large as, that of the first.
+        Dim numbers = Text.RegularExpressions.Regex.Matches(Run("pdftotext", "-bbox """ & pdf & """ -"), "xMin=""([\d.]+)"" yMin=""([\d.]+)"" xMax=""([\d.]+)"" yMax=""([\d.]+)"">-([12])-<")
+        Assert.Equal(2, numbers.Count)
+        For k As Integer = 1 To 4
+            Assert.Equal(CDbl(numbers(0).Groups(k).Value), CDbl(numbers(1).Groups(k).Value), 1)
+        Next
+    End Sub
 
-        ' cups-pdf writes the job into ~/PDF.
+    ''' <summary>Runs print and waits for the job that cups-pdf writes into ~/PDF; checks its page count.</summary>
+    Private Shared Function PrintedPdf(ByVal pages As Integer, ByVal print As Action) As String
+        Dim pdfDir As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
+        Dim before As String() = If(Directory.Exists(pdfDir), Directory.GetFiles(pdfDir), New String() {})
+        print()
         Dim pdf As String = Nothing
         For i As Integer = 1 To 120
             pdf = If(Directory.Exists(pdfDir), Directory.GetFiles(pdfDir, "*.pdf").Except(before).FirstOrDefault(), Nothing)
@@ -35,11 +49,28 @@ Public Class PrintTests
             Threading.Thread.Sleep(500)
         Next
         Assert.NotNull(pdf)
-        Assert.Matches("Pages:\s+2\s", Run("pdfinfo", """" & pdf & """"))
-        Dim words As String = Run("pdftotext", """" & pdf & """ -")
-        Assert.Contains("Sports Day", words)
-        Assert.Contains("-1-", words)
-        Assert.Contains("-2-", words)
+        Assert.Matches("Pages:\s+" & pages & "\s", Run("pdfinfo", """" & pdf & """"))
+        Return pdf
+    End Function
+
+    <Fact>
+    Public Sub A_range_that_starts_after_the_first_sheet_prints_its_own_sheets()
+        Dim expected As String() = Nothing
+        Dim pdf As String = PrintedPdf(2, Sub() UI(Sub()
+               F.RadioButton1.Checked = True
+               OpenFolder(Photos)
+               F.Button4.PerformClick()
+               F.CheckBox1.Checked = True
+               F.RadioButton7.Checked = True
+               F.TextBox4.Text = "2-3"
+               expected = {Column(0)(Array.IndexOf(Column(2), "2")), Column(0)(Array.IndexOf(Column(2), "3"))}
+               F.Button10.PerformClick()
+               F.CheckBox1.Checked = False
+               F.RadioButton6.Checked = True
+           End Sub))
+        ' In A4横1枚, sheets 2 and 3 are the photos numbered 2 and 3.
+        Dim names = Text.RegularExpressions.Regex.Matches(Run("pdftotext", """" & pdf & """ -"), "\w+\.(jpg|png|bmp|gif)")
+        Assert.Equal(expected, names.Cast(Of Text.RegularExpressions.Match).Select(Function(m) m.Value).ToArray())
     End Sub
 
     <Fact>
