@@ -112,15 +112,15 @@ Partial Public Class Form1
             Dim a As String
             '／でフォルダ分け
             a = d_Path  'ディレクトリ全パス 
-            ' Splitting on backslashes and rejoining all but the last part stores the folder above
-            ' the chosen one, with a trailing backslash; for example "C:\Photos\Event" gives
-            ' "C:\Photos\". With fewer than three parts, as in "C:\Photos", the stored path
-            ' becomes empty.
-            a_Path = a.Split("\")
+            ' Splitting on the directory separator and rejoining all but the last part stores the
+            ' folder above the chosen one, with a trailing separator; for example "C:\Photos\Event"
+            ' gives "C:\Photos\" and "/home/Photos/Event" gives "/home/Photos/". With fewer than
+            ' three parts, as in "C:\Photos" or "/Photos", the stored path becomes empty.
+            a_Path = a.Split(IO.Path.DirectorySeparatorChar)
             MakePath = ""
             If a_Path.GetUpperBound(0) > 1 Then
                 For Cnt As Short = 0 To (a_Path.GetUpperBound(0) - 1)
-                    MakePath = MakePath & a_Path(Cnt) & "\"
+                    MakePath = MakePath & a_Path(Cnt) & IO.Path.DirectorySeparatorChar
                 Next
             End If
 
@@ -149,6 +149,7 @@ Partial Public Class Form1
 
         sumnailFlug = False
         ary = IO.Directory.GetFiles(d_Path, "*.*") 'プロジェクトフォルダの名前を取得
+        Array.Sort(ary)
 
         '指定フォルダ内にあるすべてのファイルの数だけ繰り返し
         For i = 0 To ary.Length - 1

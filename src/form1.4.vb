@@ -98,8 +98,8 @@ Partial Public Class Form1
                 rZoom = rZoom2
             End If
         ElseIf (RadioButton9.Checked) Then
-            rZoom2 = CSng((Panel1.Height - 20) / 500)
-            rZoom3 = CSng((Panel1.Width - 20) / 350)
+            rZoom2 = CSng((Panel1.Height - 20) / 350)
+            rZoom3 = CSng((Panel1.Width - 20) / 500)
             If (rZoom2 >= rZoom3) Then
                 rZoom = rZoom3
             Else
