@@ -31,6 +31,22 @@ Public Class FolderTests
     End Sub
 
     <Fact>
+    Public Sub The_strip_lists_a_folders_photos_by_name()
+        Dim many As String = Path.Combine(WorkDir, "many")
+        Directory.CreateDirectory(many)
+        Dim names As String() = Enumerable.Range(1, 20).Select(Function(n) "p" & n.ToString("00") & ".png").ToArray()
+        Using bmp As New Bitmap(8, 6)
+            For Each name In names
+                bmp.Save(Path.Combine(many, name), Imaging.ImageFormat.Png)
+            Next
+        End Using
+        UI(Sub()
+               OpenFolder(many)
+               Assert.Equal(names, Column(0).Take(20).ToArray())
+           End Sub)
+    End Sub
+
+    <Fact>
     Public Sub A_folder_without_pictures_gives_no_photos()
         Dim empty As String = Path.Combine(WorkDir, "empty")
         Directory.CreateDirectory(empty)
