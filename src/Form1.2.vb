@@ -475,6 +475,7 @@ Partial Public Class Form1
         Dim g As Graphics
         With PictureBox4
             ' A new bitmap replaces the sample image on every layout change.
+            If .Image IsNot Nothing Then .Image.Dispose()
             .Image = New Bitmap(.Size.Width, .Size.Height)
             .SizeMode = PictureBoxSizeMode.Normal
             g = Graphics.FromImage(.Image)

@@ -46,6 +46,7 @@ Partial Public Class Form1
         With PictureBox1
             ' A fresh bitmap the size of the PictureBox is made on every call, so each call
             ' redraws the whole page from nothing.
+            If .Image IsNot Nothing Then .Image.Dispose()
             .Image = New Bitmap(.Size.Width, .Size.Height)
             .SizeMode = PictureBoxSizeMode.Normal
             gra = Graphics.FromImage(.Image)

@@ -54,8 +54,8 @@ Partial Public Class Form1
             End If
         End If
         ps = Nothing
-        ' Static keeps the page number across PrintPage calls. It is reset only when the last page
-        ' is printed.
+        ' Static keeps the page number across PrintPage calls. It is reset when the last page is
+        ' printed or a page fails.
         Static intPageNo As Integer
 
         intPageNo += 1
@@ -152,7 +152,7 @@ Partial Public Class Form1
                     ' 5 and 6) and size (columns 3 and 4).
                     If ghenkei_Flug = True Or (Single.Parse(strGazo_list(7, i)) > 1.65 OrElse Single.Parse(strGazo_list(7, i)) < 1.25) Then
 
-                        e.Graphics.DrawImage(bmp_, (x1 + intSize + gX) * sinKakudai, (y2_ + intSize + gY) * sinKakudai, (w1 - intSize * 2 - (500 - h)) * sinKakudai, (h1 - intSize * 2 - (350 - w)) * sinKakudai)
+                        e.Graphics.DrawImage(bmp_, (x1 + intSize + gX) * sinKakudai, (y2_ + intSize + gY) * sinKakudai, (w1 - intSize * 2 - (500 - w)) * sinKakudai, (h1 - intSize * 2 - (350 - h)) * sinKakudai)
                     Else
                         e.Graphics.DrawImage(bmp_, (x1 + intSize) * sinKakudai, (y2_ + intSize) * sinKakudai, CInt(500 - intSize * 2 - x1 * 2) * sinKakudai, (CInt(350 - intSize * 2 - y2_ * 2)) * sinKakudai)
                     End If
@@ -371,7 +371,7 @@ Partial Public Class Form1
                             End If
 
                             If CheckBox1.Checked = True Then
-                                e.Graphics.DrawString(strGazo_list(0, j), fo, brush1, (f_jYun8X(ii) + intSize + CInt(CDbl(strGazo_list(5, j)) * 0.353)) * sinKakudai, (f_jYun8Y(ii) + intSize + CInt(CDbl(strGazo_list(6, j)) * 0.353)) * sinKakudai)
+                                e.Graphics.DrawString(strGazo_list(0, j), fo, brush1, (f_jYun8X(ii) + intSize + CInt(CDbl(strGazo_list(5, j)) * 0.354)) * sinKakudai, (f_jYun8Y(ii) + intSize + CInt(CDbl(strGazo_list(6, j)) * 0.354)) * sinKakudai)
                             End If
                             a_temp = a_temp + 1
 
@@ -404,6 +404,10 @@ Partial Public Class Form1
                 count = 0
             End If
         Catch ex As Exception
+            fo.Dispose()
+            brush1.Dispose()
+            intPageNo = 0
+            count = 0
             MessageBox.Show(Err.Description)
         End Try
 

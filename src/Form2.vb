@@ -35,8 +35,7 @@ Public Class Form2
             If aa <> "" Then
                 aa = aa & ","
             End If
-            ' Selected indices are joined with commas, and the result is then parsed as a single
-            ' index.
+            ' Selected indices are joined with commas; the first of them is opened.
             aa = aa & ListView1.SelectedIndices(i).ToString
 
         Next
@@ -47,13 +46,8 @@ Public Class Form2
         End If
         '--------------------
 
-        Form1.openFilename = ListView1.Items(Short.Parse(aa)).SubItems(1).Text
-
-        '起動と同じ処理
-        s_Fileopen(Form1.openFilename)
-
-        'キャンセル時と動作をそろえる
-        Form1.dataSaveFlug = False
+        '起動と同じ処理（開けた時だけ保存先と保存フラグが変わる）
+        s_Fileopen(ListView1.Items(Short.Parse(aa.Split(","c)(0))).SubItems(1).Text)
 
         Me.Close()
 
@@ -202,6 +196,8 @@ Public Class Form2
                 '画像枠線表示
                 Call .s_Wakumark()
                 .sumnailFlug = True
+                .openFilename = openfile
+                .dataSaveFlug = False
 
             End With
 ' Both the normal path and the GYOJI rejection reach here, so the reader is closed on each.
@@ -244,7 +240,9 @@ Shuuryou1:
                 End If
 
                 '-------ファイル削除---------------
-                System.IO.File.Delete(ListView1.Items(Short.Parse(aa)).SubItems(1).Text)
+                For Each idx As String In aa.Split(","c)
+                    System.IO.File.Delete(ListView1.Items(Short.Parse(idx)).SubItems(1).Text)
+                Next
 
                 '------------------------------
                 '表示

@@ -151,6 +151,7 @@ Public Class Form3
         Me.PictureBox2.Height = KAKUDAI + 15
 
         With Me.PictureBox2
+            If .Image IsNot Nothing Then .Image.Dispose()
             .Image = New Bitmap(.Size.Width, .Size.Height)
             .SizeMode = PictureBoxSizeMode.Normal
             myG = Graphics.FromImage(.Image)
@@ -295,7 +296,7 @@ Public Class Form3
                         Exit Sub
                     End If
                 Next
-            ElseIf Me.icon_onFL = True Then '新規追加
+            ElseIf Me.icon_onFL = True AndAlso Me.sumX <> 999 Then '新規追加
                 Me.s_Icon_set(icon_w, icon_h)
                 Exit Sub
             End If
@@ -457,6 +458,7 @@ Public Class Form3
                     ' placed text. For example, 24 at 0.5 gives 12 point.
                     Dim myFont As New Font(Me.ComboBox2.Text, CInt(Me.ComboBox3.Text) * Gazo_kakudai, FontStyle.Regular)
                     If Me.CheckBox6.Checked Then
+                        myFont.Dispose()
                         myFont = New Font(Me.ComboBox2.Text, CInt(Me.ComboBox3.Text) * Gazo_kakudai, FontStyle.Bold)
                     End If
 
@@ -513,12 +515,14 @@ Public Class Form3
 
                         End If
 
+                        g.Dispose()
                         ' The picture box shrinks to the crop size, and the export uses this size.
                         PictureBox1.Width = r.Width
                         PictureBox1.Height = r.Height
                         'クロッピング処理
                         '再割付
                         With Me.PictureBox1
+                            If .Image IsNot Nothing Then .Image.Dispose()
                             .Image = New Bitmap(.Size.Width, .Size.Height)
                             .SizeMode = PictureBoxSizeMode.Normal
                             g = Graphics.FromImage(.Image)
@@ -527,7 +531,7 @@ Public Class Form3
 
                         g.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
 
-                        g.DrawImage(New Bitmap(bmp), 0, 0)
+                        g.DrawImage(bmp, 0, 0)
 
                         bmp.Dispose()
                         g.Dispose()
@@ -588,7 +592,7 @@ Public Class Form3
         Dim ff As FontFamily
         For Each ff In ifont.Families
             'Regular (標準)のフォントスタイルをサポートしているものに限定する
-            If ff.IsStyleAvailable(FontStyle.Regular) Then
+            If ff.IsStyleAvailable(FontStyle.Regular) AndAlso Not Me.ComboBox2.Items.Contains(ff.Name) Then
                 Me.ComboBox2.Items.Add(ff.Name)
             End If
         Next
@@ -722,7 +726,9 @@ Public Class Form3
         Dim bmp2 As Image = New Bitmap(bmp, CInt(Me.zuWidth), CInt(Me.zuHeight))
         '戻る時
         If Me.gazo_brite <> 0 Then
-            bmp2 = AdjustBrightness(bmp2, Me.gazo_brite)
+            Dim bmp3 As Image = AdjustBrightness(bmp2, Me.gazo_brite)
+            bmp2.Dispose()
+            bmp2 = bmp3
         End If
         gp.DrawImage(bmp2, 0, 0)
         bmp.Dispose()
@@ -752,6 +758,7 @@ Public Class Form3
             If CDbl(strMoji(5, press)) <> 1 Then
                 Dim myFont As New Font(strMoji(3, press), CInt(strMoji(4, press)) * Me.Gazo_kakudai, FontStyle.Regular)
                 If CBool(strMoji(12, press)) Then
+                    myFont.Dispose()
                     myFont = New Font(strMoji(3, press), CInt(strMoji(4, press)) * Me.Gazo_kakudai, FontStyle.Bold)
                 End If
 
@@ -844,7 +851,8 @@ Public Class Form3
             Me.CheckBox8.Checked = False
         Else
             Me.sumX = 999
-            icon_onFL = False
+            ' Placed icons stay an unexported edit.
+            icon_onFL = icon_onFL AndAlso UBound(strIcon, 2) > 0
             Me.PictureBox1.Invalidate()
             Me.PictureBox2.Invalidate()
             CheckBox2.BackColor = Color.LightSeaGreen
@@ -871,7 +879,8 @@ Public Class Form3
             Me.PictureBox1.Invalidate()
             CheckBox8.BackColor = Color.Green
             CheckBox8.Text = "文字　　　　　OFF"
-            Me.moji_onFL = False
+            ' Placed text stays an unexported edit.
+            Me.moji_onFL = Me.moji_onFL AndAlso UBound(strMoji, 2) > 0
             Me.CheckBox9.Checked = False
             Me.GroupBox6.Enabled = False
 

@@ -282,8 +282,8 @@ Partial Public Class Form1
                         ' Example with tmpMax 10 and the number at 4: tatenSum is 4 and 6 numbers
                         ' remain, so it moves to 8. From 8 only 2 remain, so it moves to 10.
                         If ((tmpMax - tatenSum) < 4) Then
-                            f_oKuri = insatuGazo_No + (tmpMax - tatenSum)
-                            insatuGazo_No = insatuGazo_No + (tmpMax - tatenSum)
+                            f_oKuri = tatenSum + (tmpMax - tatenSum)
+                            insatuGazo_No = tatenSum + (tmpMax - tatenSum)
                         Else
                             f_oKuri = tatenSum + 4
                             insatuGazo_No = tatenSum + 4
@@ -612,6 +612,7 @@ Partial Public Class Form1
         Dim pk As PaperKind
 
         '用紙の設定------------------------------------------------------------------
+        setPaperSize = False
         If (RadioButton9.Checked) Then
             'L判
             pss = New PaperSize("L判", 350, 500)
@@ -708,12 +709,10 @@ Partial Public Class Form1
             tmpStart = CInt(strTmp(0))
             tmpEnd = CInt(strTmp(1))
 
-            ' A reversed range such as "3-2" still passes the check below and gives insatuMaisuu
-            ' 0.
             insatuMaisuu = tmpEnd - tmpStart + 1
 
-            'ページ指定が正しい指定されているかどうかの確認
-            If (tmpStart < 1 Or tmpStart > Math.Ceiling(tmpMax / toriSuu) Or tmpEnd < 1 Or tmpEnd > Math.Ceiling(tmpMax / toriSuu)) Then
+            'ページ指定が正しい指定されているかどうかの確認（"3-2"のような逆順も不可）
+            If (tmpStart < 1 Or tmpStart > Math.Ceiling(tmpMax / toriSuu) Or tmpEnd < tmpStart Or tmpEnd > Math.Ceiling(tmpMax / toriSuu)) Then
                 MessageBox.Show("ページ番号の指定が正しくありません。再確認して入力ください。")
                 insatuErr_Flug = True
                 Exit Sub
