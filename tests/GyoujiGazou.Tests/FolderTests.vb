@@ -140,6 +140,9 @@ Public Class FolderTests
                Assert.Equal("4 1/2", F.insatuGazo_No & " " & F.TextBox3.Text)
                Assert.Equal("5 2/2", go(F.Button13))
                Assert.Equal("4 1/2", go(F.Button12))
+               ' From inside a sheet, forward goes to the last number of the next sheet.
+               F.insatuGazo_No = 3
+               Assert.Equal("5 2/2", go(F.Button13))
 
                F.RadioButton1.Checked = True
                Assert.Equal("1 1/5", F.insatuGazo_No & " " & F.TextBox3.Text)

@@ -67,6 +67,36 @@ Public Class JobFileTests
     End Sub
 
     <Fact>
+    Public Sub Open_keeps_unsaved_work_on_No_and_opens_the_first_of_several_chosen()
+        Dim names As String() = {"一番目.txt", "二番目.txt"}
+        For Each name In names
+            File.WriteAllLines(Path.Combine(WorkDir, "data", name), {Photos & ",1,枠なし_99", "3,1,False", name & ",2026年01月01日,GYOJI", "a_land.jpg,1,1"}, Text.Encoding.GetEncoding("shift_jis"))
+        Next
+        Dim first As ListViewItem = Nothing
+        Dim choose = Function(answer As DialogResult) Boxes(answer, Sub()
+                                                                       Dim f2 As New Form2()
+                                                                       f2.Show()
+                                                                       first = Nothing
+                                                                       For Each item As ListViewItem In f2.ListView1.Items
+                                                                           If names.Contains(item.Text) Then item.Selected = True : first = If(first, item)
+                                                                       Next
+                                                                       f2.Button1.PerformClick()
+                                                                   End Sub)
+        UI(Sub()
+               OpenFolder(Photos)
+               F.TextBox1.Text = "作業中"
+               F.dataSaveFlug = True
+           End Sub)
+        Assert.Equal({"ファイルを開きます。作成中のデータは破棄されますがよろしいですか？"}, choose(DialogResult.No))
+        UI(Sub() Assert.Equal({"作業中", "", "True"}, {F.TextBox1.Text, F.openFilename, CStr(F.dataSaveFlug)}))
+        choose(DialogResult.Yes)
+        UI(Sub() Assert.Equal({first.Text, first.SubItems(1).Text, "False"}, {F.TextBox1.Text, F.openFilename, CStr(F.dataSaveFlug)}))
+        For Each name In names
+            File.Delete(Path.Combine(WorkDir, "data", name))
+        Next
+    End Sub
+
+    <Fact>
     Public Sub A_file_without_GYOJI_is_refused()
         Dim other As String = Path.Combine(WorkDir, "data", "other.txt")
         File.WriteAllLines(other, {Photos & ",2,枠なし_99", "0,0,False", "a,b,c", "a_land.jpg,1,1"}, Text.Encoding.GetEncoding("shift_jis"))

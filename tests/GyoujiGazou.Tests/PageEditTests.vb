@@ -136,6 +136,38 @@ Public Class PageEditTests
     End Sub
 
     <Fact>
+    Public Sub Placed_icons_and_texts_still_lock_the_size_and_ask_on_close_when_their_mode_is_off()
+        Dim icon As String = MakeIcon("keep.png")
+        For Each kind In {"icon", "text"}
+            Dim f3 As Form3 = Nothing
+            UI(Sub()
+                   OpenEditor()
+                   f3 = Form3()
+                   If kind = "icon" Then
+                       f3.CheckBox2.Checked = True
+                       PickIcon(f3, "keep.png")
+                       ClickPage(f3, 10, 10)
+                       f3.CheckBox2.Checked = False
+                       ' Back on, with no icon picked, a click places nothing.
+                       f3.CheckBox2.Checked = True
+                       ClickPage(f3, 50, 50)
+                       Assert.Equal(1, CType(Field(f3, "strIcon"), String(,)).GetUpperBound(1))
+                       f3.CheckBox2.Checked = False
+                   Else
+                       f3.CheckBox8.Checked = True
+                       f3.TextBox2.Text = "AB"
+                       f3.ComboBox3.Text = "24"
+                       ClickPage(f3, 10, 200)
+                       f3.CheckBox8.Checked = False
+                   End If
+               End Sub)
+            Assert.Contains("画像切取り中のため縮小変更はできません。", Boxes(DialogResult.OK, Sub() f3.ToolStripComboBox1.Text = "80"))
+            Assert.Equal({"編集した画像出力をしていませんが、よろしいでしょうか？"}, Boxes(DialogResult.Yes, Sub() f3.Close()))
+        Next
+        File.Delete(icon)
+    End Sub
+
+    <Fact>
     Public Sub Form3_brightness_size_and_icon_deletion_follow_their_rules()
         Dim icon As String = MakeIcon("mark.png")
         Dim f3 As Form3 = Nothing

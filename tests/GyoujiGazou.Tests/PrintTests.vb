@@ -110,6 +110,30 @@ Public Class PrintTests
     End Sub
 
     <Fact>
+    Public Sub L_size_is_refused_on_a_printer_without_custom_sizes_after_A4_was_found()
+        Dim original As Drawing.Printing.PrinterSettings = Nothing
+        UI(Sub()
+               F.RadioButton2.Checked = True
+               OpenFolder(Photos)
+               F.Button4.PerformClick()
+               Assert.True(CBool(Field(F, "setPaperSize")))
+               ' The same printer, listing A4 alone.
+               original = F.PrintDocument1.PrinterSettings
+               Dim a4Only As New Drawing.Printing.PrinterSettings With {.PrinterName = original.PrinterName}
+               Dim a4 = a4Only.PaperSizes.Cast(Of Drawing.Printing.PaperSize).First(Function(p) p.Kind = Drawing.Printing.PaperKind.A4)
+               Priv(a4Only.PaperSizes, "Clear")
+               a4Only.PaperSizes.Add(a4)
+               F.PrintDocument1.PrinterSettings = a4Only
+               F.RadioButton9.Checked = True
+           End Sub)
+        Assert.Equal({"指定サイズの紙が利用できませんので印刷を中止します。"}, Boxes(DialogResult.OK, Sub() F.Button10.PerformClick()))
+        UI(Sub()
+               F.PrintDocument1.PrinterSettings = original
+               F.RadioButton2.Checked = True
+           End Sub)
+    End Sub
+
+    <Fact>
     Public Sub CheckBox4_shows_the_page_at_full_size_with_scrolling_and_back()
         UI(Sub()
                F.RadioButton2.Checked = True
