@@ -1,10 +1,3 @@
-Imports System.Data.OleDb '追加
-
-Imports System.IO
-Imports System.Drawing.Drawing2D '線の形状参照用
-Imports System.Drawing.Imaging '色を反転するために必要
-Imports System.Drawing '色を反転するために必要
-
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 

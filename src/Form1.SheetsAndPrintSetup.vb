@@ -1,13 +1,4 @@
-Imports System.Drawing.Graphics
-Imports System
-Imports System.Drawing
-Imports System.Drawing.Imaging
-Imports System.Drawing.Drawing2D
-Imports Microsoft.Win32
 Imports System.Drawing.Printing
-
-Imports System.Data.OleDb
-
 
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
