@@ -32,10 +32,9 @@ Partial Public Class Form1
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click, ToolStripButton7.Click
         ' An empty GazosaveName makes the button do nothing; it also forms the default file name
         ' below.
-        If GazosaveName = "" Then
-        Else
+        If GazosaveName <> "" Then
 
-            '初期表示するディレクトリの指定（My.Settings.imageFolder）
+            '初期表示するディレクトリの指定（My.Settings.gazo_save_1）
             If My.Settings.gazo_save_1 = "" Then
 
                 ' With no folder recorded yet, the dialog starts on the desktop; after a save it

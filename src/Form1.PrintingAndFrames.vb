@@ -53,7 +53,6 @@ Partial Public Class Form1
                 e.Graphics.TranslateTransform((ps.Margins.Left - ps.HardMarginX) * -1, (ps.Margins.Top - ps.HardMarginY) * -1)
             End If
         End If
-        ps = Nothing
         ' Static keeps the page number across PrintPage calls. It is reset when the last page is
         ' printed or a page fails.
         Static intPageNo As Integer
@@ -64,7 +63,7 @@ Partial Public Class Form1
         ' Rounds the start number up to a whole page of toriSuu slots. For example, Start_print_N
         ' 5 with toriSuu 4 gives Ceiling(1.25) * 4 = 8. Start_print_N must be at least 1, or the
         ' integer division below divides by zero and the Catch shows the message.
-        nowPage = CShort(Math.Ceiling(CDbl(Start_print_N / toriSuu)) * toriSuu)
+        nowPage = CShort(Math.Ceiling(Start_print_N / toriSuu) * toriSuu)
 
         ' Only rows with a non-zero number in column 2 are counted, and tmpMax1 keeps the highest
         ' number. Every column 2 entry must convert with CInt or the page fails.
@@ -143,8 +142,7 @@ Partial Public Class Form1
 
                 ' A missing file only skips the photo; the frame, file name and footer text are
                 ' still drawn.
-                If System.IO.File.Exists(d_Path + "\" + (strGazo_list(0, i))) = False Then
-                Else
+                If System.IO.File.Exists(d_Path + "\" + strGazo_list(0, i)) Then
                     Dim bmp_ As New Bitmap(IO.Path.Combine(d_Path, strGazo_list(0, i)))
                     ' Column 7 is parsed even when ghenkei_Flug is set, because Or evaluates both
                     ' sides, so it must always hold a number. A value from 1.25 to 1.65 fills the
@@ -154,7 +152,7 @@ Partial Public Class Form1
 
                         e.Graphics.DrawImage(bmp_, (x1 + intSize + gX) * sinKakudai, (y2_ + intSize + gY) * sinKakudai, (w1 - intSize * 2 - (500 - w)) * sinKakudai, (h1 - intSize * 2 - (350 - h)) * sinKakudai)
                     Else
-                        e.Graphics.DrawImage(bmp_, (x1 + intSize) * sinKakudai, (y2_ + intSize) * sinKakudai, CInt(500 - intSize * 2 - x1 * 2) * sinKakudai, (CInt(350 - intSize * 2 - y2_ * 2)) * sinKakudai)
+                        e.Graphics.DrawImage(bmp_, (x1 + intSize) * sinKakudai, (y2_ + intSize) * sinKakudai, (500 - intSize * 2 - x1 * 2) * sinKakudai, (350 - intSize * 2 - y2_ * 2) * sinKakudai)
                     End If
                     ' Disposing right after drawing releases the image file before the next one is
                     ' opened.
@@ -169,11 +167,11 @@ Partial Public Class Form1
                     ' over the whole slot, without the intSize inset.
                     Dim bx_ As New Bitmap(getImage(waku_Name))
                     ' The frame spans 500 by 350 less the hard margin on both sides.
-                    e.Graphics.DrawImage(bx_, CInt(x1) * sinKakudai, CInt(y2_) * sinKakudai, (500 - x1 * 2) * sinKakudai, (CInt(350 - y2_ * 2)) * sinKakudai)
+                    e.Graphics.DrawImage(bx_, x1 * sinKakudai, y2_ * sinKakudai, (500 - x1 * 2) * sinKakudai, (350 - y2_ * 2) * sinKakudai)
                     bx_.Dispose()
                 Else
                     Dim bx_ As New Bitmap(waku_Name)
-                    e.Graphics.DrawImage(bx_, CInt(x1) * sinKakudai, CInt(y2_) * sinKakudai, (500 - x1 * 2) * sinKakudai, (CInt(350 - y2_ * 2)) * sinKakudai)
+                    e.Graphics.DrawImage(bx_, x1 * sinKakudai, y2_ * sinKakudai, (500 - x1 * 2) * sinKakudai, (350 - y2_ * 2) * sinKakudai)
                     bx_.Dispose()
                 End If
                 'ファイル名の印刷
@@ -181,20 +179,19 @@ Partial Public Class Form1
                     e.Graphics.DrawString(strGazo_list(0, i), fo, brush1, (x1 + intSize + gX) * sinKakudai, (y2_ + intSize + gY) * sinKakudai)
                 End If
                 '校正日付、（校正者印）
-                e.Graphics.DrawString(TextBox1.Text, fo, brush1, CInt(350) * sinKakudai, y2 * sinKakudai)
+                e.Graphics.DrawString(TextBox1.Text, fo, brush1, 350 * sinKakudai, y2 * sinKakudai)
                 '固定文字
-                e.Graphics.DrawString(TextBox2.Text, fo, brush1, CInt(40) * sinKakudai, y2 * sinKakudai)
+                e.Graphics.DrawString(TextBox2.Text, fo, brush1, 40 * sinKakudai, y2 * sinKakudai)
             ElseIf RadioButton1.Checked = True Then
 
-                If System.IO.File.Exists(d_Path + "\" + (strGazo_list(0, i))) = False Then
-                Else
+                If System.IO.File.Exists(d_Path + "\" + strGazo_list(0, i)) Then
                     Dim bmp_ As New Bitmap(IO.Path.Combine(d_Path, strGazo_list(0, i)))
                     If ghenkei_Flug = True Or (Single.Parse(strGazo_list(7, i)) > 1.65 OrElse Single.Parse(strGazo_list(7, i)) < 1.25) Then
 
-                        e.Graphics.DrawImage(bmp_, (56 + intSize + CInt(strGazo_list(5, i))) * sinKakudai, (20 + intSize + CInt(strGazo_list(6, i))) * sinKakudai, CInt(CInt(strGazo_list(3, i)) - intSize * 2) * sinKakudai, (CInt(CInt(strGazo_list(4, i)) - intSize * 2)) * sinKakudai)
+                        e.Graphics.DrawImage(bmp_, (56 + intSize + CInt(strGazo_list(5, i))) * sinKakudai, (20 + intSize + CInt(strGazo_list(6, i))) * sinKakudai, (CInt(strGazo_list(3, i)) - intSize * 2) * sinKakudai, (CInt(strGazo_list(4, i)) - intSize * 2) * sinKakudai)
                     Else
                         'A4サイズ=1160×820
-                        e.Graphics.DrawImage(bmp_, CInt((56 + intSize)) * sinKakudai, CInt((20 + intSize)) * sinKakudai, CInt(1044 - intSize * 2) * sinKakudai, (CInt(768 - intSize * 2)) * sinKakudai)
+                        e.Graphics.DrawImage(bmp_, (56 + intSize) * sinKakudai, (20 + intSize) * sinKakudai, (1044 - intSize * 2) * sinKakudai, (768 - intSize * 2) * sinKakudai)
                     End If
                     bmp_.Dispose()
                 End If
@@ -203,26 +200,26 @@ Partial Public Class Form1
                 If waku_Name = "枠なし_99" Then
                 ElseIf waku_Name.StartsWith("w") Then
                     Dim bx_ As New Bitmap(getImage(waku_Name))
-                    e.Graphics.DrawImage(bx_, CInt(56) * sinKakudai, CInt(20) * sinKakudai, CInt(1044) * sinKakudai, (CInt(768)) * sinKakudai)
+                    e.Graphics.DrawImage(bx_, 56 * sinKakudai, 20 * sinKakudai, 1044 * sinKakudai, 768 * sinKakudai)
                     bx_.Dispose()
                 Else
                     Dim bx_ As New Bitmap(waku_Name)
-                    e.Graphics.DrawImage(bx_, CInt(56) * sinKakudai, CInt(20) * sinKakudai, CInt(1044) * sinKakudai, (CInt(768)) * sinKakudai)
+                    e.Graphics.DrawImage(bx_, 56 * sinKakudai, 20 * sinKakudai, 1044 * sinKakudai, 768 * sinKakudai)
                     bx_.Dispose()
                 End If
 
                 'ファイル名の印刷
                 If CheckBox1.Checked = True Then
-                    e.Graphics.DrawString(strGazo_list(0, i), fo, brush1, CInt(56 + intSize + CInt(strGazo_list(5, i))) * sinKakudai, CInt(20 + intSize + CInt(strGazo_list(6, i))) * sinKakudai)
+                    e.Graphics.DrawString(strGazo_list(0, i), fo, brush1, (56 + intSize + CInt(strGazo_list(5, i))) * sinKakudai, (20 + intSize + CInt(strGazo_list(6, i))) * sinKakudai)
                 End If
                 '枠外への印刷
                 '校正日付、（校正者印）
-                e.Graphics.DrawString(TextBox1.Text, fo, brush1, CInt(960) * sinKakudai, y2 * sinKakudai)
+                e.Graphics.DrawString(TextBox1.Text, fo, brush1, 960 * sinKakudai, y2 * sinKakudai)
                 '固定文字
-                e.Graphics.DrawString(TextBox2.Text, fo, brush1, CInt(40) * sinKakudai, y2 * sinKakudai)
+                e.Graphics.DrawString(TextBox2.Text, fo, brush1, 40 * sinKakudai, y2 * sinKakudai)
                 'ページ数の印刷
                 If RadioButton6.Checked = True Then
-                    e.Graphics.DrawString("-" & intPageNo & "-", fo, brush1, CInt(570) * sinKakudai, y2 * sinKakudai)
+                    e.Graphics.DrawString("-" & intPageNo & "-", fo, brush1, 570 * sinKakudai, y2 * sinKakudai)
                 End If
             ElseIf RadioButton2.Checked = True Then
 
@@ -238,8 +235,7 @@ Partial Public Class Form1
                     For j = 0 To UBound(strGazo_list, 2)
                         ' 配列の各要素に対して繰り返す
                         If CInt(strGazo_list(2, i)) - a_temp = CInt(strGazo_list(2, j)) Then
-                            If System.IO.File.Exists(d_Path + "\" + (strGazo_list(0, j))) = False Then
-                            Else
+                            If System.IO.File.Exists(d_Path + "\" + strGazo_list(0, j)) Then
                                 Dim bmp_ As New Bitmap(IO.Path.Combine(d_Path, strGazo_list(0, j)))
                                 If ghenkei_Flug = True Or (Single.Parse(strGazo_list(7, j)) > 1.65 OrElse Single.Parse(strGazo_list(7, j)) < 1.25) Then
                                     ' The stored sizes are measured on the 1044 by 768 one-up
@@ -247,7 +243,7 @@ Partial Public Class Form1
                                     ' × 0.72 ≈ 752, 768 × 0.72 ≈ 553).
                                     e.Graphics.DrawImage(bmp_, (f_jYun2X(ii) + intSize + CInt(CDbl(strGazo_list(5, j)) * 0.72)) * sinKakudai, (f_jYun2Y(ii) + intSize + CInt(CDbl(strGazo_list(6, j)) * 0.72)) * sinKakudai, (CInt(CDbl(strGazo_list(3, j)) * 0.72) - intSize * 2) * sinKakudai, (CInt(CDbl(strGazo_list(4, j)) * 0.72) - intSize * 2) * sinKakudai)
                                 Else
-                                    e.Graphics.DrawImage(bmp_, CShort(f_jYun2X(ii) + intSize) * sinKakudai, CShort(f_jYun2Y(ii) + intSize) * sinKakudai, CInt(752 - intSize * 2) * sinKakudai, (CInt(552 - intSize * 2)) * sinKakudai)
+                                    e.Graphics.DrawImage(bmp_, (f_jYun2X(ii) + intSize) * sinKakudai, (f_jYun2Y(ii) + intSize) * sinKakudai, (752 - intSize * 2) * sinKakudai, (552 - intSize * 2) * sinKakudai)
                                 End If
                                 bmp_.Dispose()
                             End If
@@ -255,11 +251,11 @@ Partial Public Class Form1
                             If waku_Name = "枠なし_99" Then
                             ElseIf waku_Name.StartsWith("w") Then
                                 Dim bx_ As New Bitmap(getImage(waku_Name))
-                                e.Graphics.DrawImage(bx_, CInt(f_jYun2X(ii)) * sinKakudai, CInt(f_jYun2Y(ii)) * sinKakudai, CInt(752) * sinKakudai, (CInt(552)) * sinKakudai)
+                                e.Graphics.DrawImage(bx_, f_jYun2X(ii) * sinKakudai, f_jYun2Y(ii) * sinKakudai, 752 * sinKakudai, 552 * sinKakudai)
                                 bx_.Dispose()
                             Else
                                 Dim bx_ As New Bitmap(waku_Name)
-                                e.Graphics.DrawImage(bx_, CInt(f_jYun2X(ii)) * sinKakudai, CInt(f_jYun2Y(ii)) * sinKakudai, CInt(752) * sinKakudai, (CInt(552)) * sinKakudai)
+                                e.Graphics.DrawImage(bx_, f_jYun2X(ii) * sinKakudai, f_jYun2Y(ii) * sinKakudai, 752 * sinKakudai, 552 * sinKakudai)
                                 bx_.Dispose()
                             End If
 
@@ -275,12 +271,12 @@ Partial Public Class Form1
                 Next ii
                 '*********************以下枠外への印刷
                 '校正日付、（校正者印）
-                e.Graphics.DrawString(TextBox1.Text, fo, brush1, CInt(680) * sinKakudai, y1 * sinKakudai)
+                e.Graphics.DrawString(TextBox1.Text, fo, brush1, 680 * sinKakudai, y1 * sinKakudai)
                 '固定文字
-                e.Graphics.DrawString(TextBox2.Text, fo, brush1, CInt(40) * sinKakudai, y1 * sinKakudai)
+                e.Graphics.DrawString(TextBox2.Text, fo, brush1, 40 * sinKakudai, y1 * sinKakudai)
                 'ページ印刷
                 If RadioButton6.Checked = True Then
-                    e.Graphics.DrawString("-" & intPageNo & "-", fo, brush1, CInt(400) * sinKakudai, y1 * sinKakudai)
+                    e.Graphics.DrawString("-" & intPageNo & "-", fo, brush1, 400 * sinKakudai, y1 * sinKakudai)
                 End If
             ElseIf RadioButton3.Checked = True Then
 
@@ -293,15 +289,14 @@ Partial Public Class Form1
                     For j = 0 To UBound(strGazo_list, 2)
                         ' 配列の各要素に対して繰り返す
                         If CInt(strGazo_list(2, i)) - a_temp = CInt(strGazo_list(2, j)) Then
-                            If System.IO.File.Exists(d_Path + "\" + (strGazo_list(0, j))) = False Then
-                            Else
+                            If System.IO.File.Exists(d_Path + "\" + strGazo_list(0, j)) Then
                                 Dim bmp_ As New Bitmap(IO.Path.Combine(d_Path, strGazo_list(0, j)))
                                 If ghenkei_Flug = True Or (Single.Parse(strGazo_list(7, j)) > 1.65 OrElse Single.Parse(strGazo_list(7, j)) < 1.25) Then
                                     ' 0.494 maps the one-up measurements to the 516 by 380 four-up
                                     ' slot (1044 × 0.494 ≈ 516, 768 × 0.494 ≈ 379).
                                     e.Graphics.DrawImage(bmp_, (f_jYunX(ii) + intSize + CInt(CDbl(strGazo_list(5, j)) * 0.494)) * sinKakudai, (f_jYunY(ii) + intSize + CInt(CDbl(strGazo_list(6, j)) * 0.494)) * sinKakudai, (CInt(CDbl(strGazo_list(3, j)) * 0.494) - intSize * 2) * sinKakudai, (CInt(CDbl(strGazo_list(4, j)) * 0.494) - intSize * 2) * sinKakudai)
                                 Else
-                                    e.Graphics.DrawImage(bmp_, CInt(f_jYunX(ii) + intSize) * sinKakudai, CInt(f_jYunY(ii) + intSize) * sinKakudai, CInt(516 - intSize * 2) * sinKakudai, (CInt(380 - intSize * 2)) * sinKakudai)
+                                    e.Graphics.DrawImage(bmp_, (f_jYunX(ii) + intSize) * sinKakudai, (f_jYunY(ii) + intSize) * sinKakudai, (516 - intSize * 2) * sinKakudai, (380 - intSize * 2) * sinKakudai)
                                 End If
                                 bmp_.Dispose()
                             End If
@@ -309,11 +304,11 @@ Partial Public Class Form1
                             If waku_Name = "枠なし_99" Then
                             ElseIf waku_Name.StartsWith("w") Then
                                 Dim bx_ As New Bitmap(getImage(waku_Name))
-                                e.Graphics.DrawImage(bx_, CInt(f_jYunX(ii)) * sinKakudai, CInt(f_jYunY(ii)) * sinKakudai, CInt(516) * sinKakudai, (CInt(380)) * sinKakudai)
+                                e.Graphics.DrawImage(bx_, f_jYunX(ii) * sinKakudai, f_jYunY(ii) * sinKakudai, 516 * sinKakudai, 380 * sinKakudai)
                                 bx_.Dispose()
                             Else
                                 Dim bx_ As New Bitmap(waku_Name)
-                                e.Graphics.DrawImage(bx_, CInt(f_jYunX(ii)) * sinKakudai, CInt(f_jYunY(ii)) * sinKakudai, CInt(516) * sinKakudai, (CInt(380)) * sinKakudai)
+                                e.Graphics.DrawImage(bx_, f_jYunX(ii) * sinKakudai, f_jYunY(ii) * sinKakudai, 516 * sinKakudai, 380 * sinKakudai)
                                 bx_.Dispose()
                             End If
 
@@ -328,12 +323,12 @@ Partial Public Class Form1
 
                 '*********************以下枠外への印刷
                 '校正日付、（校正者印）
-                e.Graphics.DrawString(TextBox1.Text, fo, brush1, CInt(960) * sinKakudai, y2 * sinKakudai)
+                e.Graphics.DrawString(TextBox1.Text, fo, brush1, 960 * sinKakudai, y2 * sinKakudai)
                 '固定文字
-                e.Graphics.DrawString(TextBox2.Text, fo, brush1, CInt(40) * sinKakudai, y2 * sinKakudai)
+                e.Graphics.DrawString(TextBox2.Text, fo, brush1, 40 * sinKakudai, y2 * sinKakudai)
                 'ページ印刷
                 If RadioButton6.Checked = True Then
-                    e.Graphics.DrawString("-" & intPageNo & "-", fo, brush1, CInt(570) * sinKakudai, y2 * sinKakudai)
+                    e.Graphics.DrawString("-" & intPageNo & "-", fo, brush1, 570 * sinKakudai, y2 * sinKakudai)
                 End If
             ElseIf RadioButton4.Checked = True Then
 
@@ -346,15 +341,14 @@ Partial Public Class Form1
                     For j = 0 To UBound(strGazo_list, 2)
                         ' 配列の各要素に対して繰り返す
                         If CInt(strGazo_list(2, i)) - a_temp = CInt(strGazo_list(2, j)) Then
-                            If System.IO.File.Exists(d_Path + "\" + (strGazo_list(0, j))) = False Then
-                            Else
+                            If System.IO.File.Exists(d_Path + "\" + strGazo_list(0, j)) Then
                                 Dim bmp_ As New Bitmap(IO.Path.Combine(d_Path, strGazo_list(0, j)))
                                 If ghenkei_Flug = True Or (Single.Parse(strGazo_list(7, j)) > 1.65 OrElse Single.Parse(strGazo_list(7, j)) < 1.25) Then
                                     ' 0.354 maps the one-up measurements to the 368 by 272
                                     ' eight-up slot (768 × 0.354 ≈ 272).
                                     e.Graphics.DrawImage(bmp_, (f_jYun8X(ii) + intSize + CInt(CDbl(strGazo_list(5, j)) * 0.354)) * sinKakudai, (f_jYun8Y(ii) + intSize + CInt(CDbl(strGazo_list(6, j)) * 0.354)) * sinKakudai, (CInt(CDbl(strGazo_list(3, j)) * 0.354) - intSize * 2) * sinKakudai, (CInt(CDbl(strGazo_list(4, j)) * 0.354) - intSize * 2) * sinKakudai)
                                 Else
-                                    e.Graphics.DrawImage(bmp_, CInt(f_jYun8X(ii) + intSize) * sinKakudai, CInt(f_jYun8Y(ii) + intSize) * sinKakudai, CInt(368 - intSize * 2) * sinKakudai, (CInt(272 - intSize * 2)) * sinKakudai)
+                                    e.Graphics.DrawImage(bmp_, (f_jYun8X(ii) + intSize) * sinKakudai, (f_jYun8Y(ii) + intSize) * sinKakudai, (368 - intSize * 2) * sinKakudai, (272 - intSize * 2) * sinKakudai)
                                 End If
                                 bmp_.Dispose()
                             End If
@@ -362,11 +356,11 @@ Partial Public Class Form1
                             If waku_Name = "枠なし_99" Then
                             ElseIf waku_Name.StartsWith("w") Then
                                 Dim bx_ As New Bitmap(getImage(waku_Name))
-                                e.Graphics.DrawImage(bx_, CInt(f_jYun8X(ii)) * sinKakudai, CInt(f_jYun8Y(ii)) * sinKakudai, CInt(368) * sinKakudai, (CInt(272)) * sinKakudai)
+                                e.Graphics.DrawImage(bx_, f_jYun8X(ii) * sinKakudai, f_jYun8Y(ii) * sinKakudai, 368 * sinKakudai, 272 * sinKakudai)
                                 bx_.Dispose()
                             Else
                                 Dim bx_ As New Bitmap(waku_Name)
-                                e.Graphics.DrawImage(bx_, CInt(f_jYun8X(ii)) * sinKakudai, CInt(f_jYun8Y(ii)) * sinKakudai, CInt(368) * sinKakudai, (CInt(272)) * sinKakudai)
+                                e.Graphics.DrawImage(bx_, f_jYun8X(ii) * sinKakudai, f_jYun8Y(ii) * sinKakudai, 368 * sinKakudai, 272 * sinKakudai)
                                 bx_.Dispose()
                             End If
 
@@ -382,12 +376,12 @@ Partial Public Class Form1
 
                 '*********************以下枠外への印刷
                 '校正日付、（校正者印）
-                e.Graphics.DrawString(TextBox1.Text, fo, brush1, CInt(680) * sinKakudai, y1 * sinKakudai)
+                e.Graphics.DrawString(TextBox1.Text, fo, brush1, 680 * sinKakudai, y1 * sinKakudai)
                 '固定文字
-                e.Graphics.DrawString(TextBox2.Text, fo, brush1, CInt(40) * sinKakudai, y1 * sinKakudai)
+                e.Graphics.DrawString(TextBox2.Text, fo, brush1, 40 * sinKakudai, y1 * sinKakudai)
                 'ページ印刷
                 If RadioButton6.Checked = True Then
-                    e.Graphics.DrawString("-" & intPageNo & "-", fo, brush1, CInt(400) * sinKakudai, y1 * sinKakudai)
+                    e.Graphics.DrawString("-" & intPageNo & "-", fo, brush1, 400 * sinKakudai, y1 * sinKakudai)
                 End If
             End If
 

@@ -67,7 +67,7 @@ Partial Public Class Form1
         End If
 
         ' If no layout option is checked, the current TrackBar1 value is kept.
-        rZoom = CDbl(TrackBar1.Value / 100)
+        rZoom = TrackBar1.Value / 100
 
         If (RadioButton2.Checked Or RadioButton4.Checked) Then
             ' Fits the 840 x 1184 page inside Panel1 less 20 px and takes the smaller ratio.
@@ -170,7 +170,6 @@ Partial Public Class Form1
                 f_oKuri = tmpMax
                 insatuGazo_No = tmpMax
                 Panel2.AutoScrollPosition = New Point(Panel2.HorizontalScroll.Maximum, 0)
-                f_oKuri = f_oKuri
                 Exit Function
             End If
 
@@ -600,7 +599,6 @@ Partial Public Class Form1
     Private Sub S_youshi()
         Dim ps As PaperSize
         Dim pss As PaperSize
-        Dim pk As PaperKind
 
         '用紙の設定------------------------------------------------------------------
         setPaperSize = False
@@ -617,11 +615,10 @@ Partial Public Class Form1
             Next
         Else
             'A4に設定する
-            pk = PaperKind.A4
             ' The loop does not stop at the first match, so the last A4 entry in the list is the
             ' one applied.
             For Each ps In PrintDocument1.PrinterSettings.PaperSizes
-                If (ps.Kind = pk) Then
+                If (ps.Kind = PaperKind.A4) Then
                     PrintDocument1.DefaultPageSettings.PaperSize = ps
                     setPaperSize = True
                 End If
@@ -664,14 +661,11 @@ Partial Public Class Form1
             insatuMaisuu = Math.Ceiling(tmpMax / toriSuu)
             Start_print_N = 1
             print_N = tmpMax
-                ret = MessageBox.Show("全ページ（" & insatuMaisuu & "ページ)印刷します", "印刷", MessageBoxButtons.OKCancel)
+            ret = MessageBox.Show("全ページ（" & insatuMaisuu & "ページ)印刷します", "印刷", MessageBoxButtons.OKCancel)
             ' Cancel only sets the flag. insatuMaisuu, Start_print_N and print_N have already been
             ' changed.
             If (ret = DialogResult.Cancel) Then
                 insatuErr_Flug = True
-            Else
-
-
             End If
         ElseIf (RadioButton7.Checked) Then
             Dim strTmp() As String

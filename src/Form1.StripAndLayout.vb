@@ -620,9 +620,5 @@ Partial Public Class Form1
 
     End Sub
 
-    Public Shared Function dummy() As Boolean
-        Return False
-    End Function
-
 
 End Class

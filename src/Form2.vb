@@ -68,9 +68,7 @@ Public Class Form2
 
         Try
             '存在しているか確認
-            Dim exbool As Boolean = False
-            exbool = System.IO.File.Exists(openfile)
-            If exbool = False Then
+            If System.IO.File.Exists(openfile) = False Then
                 MessageBox.Show("該当のホルダが削除されたか、名前が変更されているため開くことができません。")
                 Exit Sub
             End If
@@ -102,8 +100,7 @@ Public Class Form2
                     inputLine = sr.ReadLine()
                     ' Fields are split on every comma with no quoting, so a comma inside a value
                     ' shifts the later fields.
-                    Dim strSplit() As Char = {","}
-                    strArray = inputLine.Split(strSplit)
+                    strArray = inputLine.Split(","c)
 
                     If i = 0 Then
 
@@ -134,9 +131,9 @@ Public Class Form2
 
                         ' A value outside the TrackBar range throws, and the catch below reports
                         ' it.
-                        .TrackBar2.Value = (strArray(0))
+                        .TrackBar2.Value = strArray(0)
 
-                        .CheckBox1.Checked = (strArray(2))
+                        .CheckBox1.Checked = strArray(2)
 
                     End If
 

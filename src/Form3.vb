@@ -8,7 +8,6 @@ Public Class Form3
     Dim Dragging As Boolean
     Dim requireClip As Boolean = False
     Dim MousePos1, MousePos2 As Point
-    Friend Opener As Form1
     Dim myfilename As String = ""
     Dim myStart As Boolean = False
     ''' <summary>
@@ -84,8 +83,7 @@ Public Class Form3
 
             ' The file may have been removed since the strip was built. In that case the selection
             ' is cleared rather than left pointing at a missing file.
-            Dim fil As Boolean = System.IO.File.Exists((mySamunaile(0, sumX)))
-            If fil = False Then
+            If System.IO.File.Exists(mySamunaile(0, sumX)) = False Then
                 sumX = 999
                 Exit Sub
             End If
@@ -104,9 +102,7 @@ Public Class Form3
 
     Private Sub PictureBox2_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PictureBox2.Paint
         If sumX < 999 Then
-            ' 70 is the same pitch as KAKUDAI + 10 used to lay out the strip. Both must change
-            ' together.
-            e.Graphics.DrawRectangle(Pens.Red, sumX * 70, 1, 65, 72)
+            e.Graphics.DrawRectangle(Pens.Red, sumX * (KAKUDAI + 10), 1, 65, 72)
             ' Repaints the main picture so the cursor preview switches to the newly selected icon.
             Me.PictureBox1.Invalidate()
 
@@ -131,7 +127,7 @@ Public Class Form3
                 Me.mySamunaile(0, L_press) = myFN
                 Dim mybmp As New Bitmap(myFN)
                 Me.mySamunaile(1, L_press) = CStr(mybmp.Width)
-                Me.mySamunaile(2, L_press) = CStr((mybmp.Height))
+                Me.mySamunaile(2, L_press) = CStr(mybmp.Height)
                 mybmp.Dispose()
 
                 L_press = L_press + 1
@@ -485,7 +481,6 @@ Public Class Form3
                 Dim r As New Rectangle( _
         Math.Min(MousePos1.X, MousePos2.X), Math.Min(MousePos1.Y, MousePos2.Y), _
         Math.Abs(MousePos1.X - MousePos2.X), Math.Abs(MousePos1.Y - MousePos2.Y))
-                Dim myPen As New Pen(Color.Red, 3)
                 e.Graphics.DrawRectangle(Pens.Red, r)
 
                 ' Drags of 10 pixels or less on either side neither show a focus frame nor crop.
@@ -708,8 +703,8 @@ Public Class Form3
         Dim gp As Graphics
         zuWidth = CShort(Form1.PictureBox1.Width * Me.Gazo_kakudai)
         zuHeight = CShort(Form1.PictureBox1.Height * Me.Gazo_kakudai)
-        Me.PictureBox1.Width = CInt(Me.zuWidth)
-        Me.PictureBox1.Height = CInt(Me.zuHeight)
+        Me.PictureBox1.Width = Me.zuWidth
+        Me.PictureBox1.Height = Me.zuHeight
         '記事再掲載で表示が残る現象当悩み
         '前の画ゾウを破棄DISPOSE
         If Me.PictureBox1.Image IsNot Nothing Then
@@ -723,7 +718,7 @@ Public Class Form3
 
         End With
         Dim bmp As New Bitmap(IO.Path.Combine(Form1.myPath, "data", "gazo", Form1.GazosaveName))
-        Dim bmp2 As Image = New Bitmap(bmp, CInt(Me.zuWidth), CInt(Me.zuHeight))
+        Dim bmp2 As Image = New Bitmap(bmp, Me.zuWidth, Me.zuHeight)
         '戻る時
         If Me.gazo_brite <> 0 Then
             Dim bmp3 As Image = AdjustBrightness(bmp2, Me.gazo_brite)
@@ -1107,8 +1102,7 @@ Public Class Form3
                 sr.Dispose()
             End If
 
-            Dim dataExist As Boolean = System.IO.File.Exists(Form1.myPath & "\gazou\" & Me.OpenFileDialog1.SafeFileName)
-            If dataExist Then
+            If System.IO.File.Exists(Form1.myPath & "\gazou\" & Me.OpenFileDialog1.SafeFileName) Then
                 Dim abc As DialogResult
                 ' The overwrite question comes before the size check, so a file that is too large
                 ' is rejected even after the user agrees to overwrite.
@@ -1157,9 +1151,7 @@ Public Class Form3
         Next
 
 
-        Dim dataExist As Boolean = System.IO.File.Exists((Me.mySamunaile(0, sumX)))
-
-        If dataExist = False Then
+        If System.IO.File.Exists(Me.mySamunaile(0, sumX)) = False Then
             Exit Sub
         End If
 
