@@ -23,10 +23,10 @@ Partial Public Class Form1
         Dim fnt As System.Drawing.Font
         Dim myBrush As SolidBrush
         Dim gra As Graphics
-        Dim areaTop, areaLeft As Integer '印刷可能な領域を取得
-        Dim wad, hed As Integer '原点を取得
-        Dim wideSize, nagato As Single '本文の横と長さ
-        Dim mojiLeft, mojiTop As Single '名前の位置
+        Dim areaWidth, areaHeight As Integer '印刷可能な領域の幅と高さ
+        Dim marginX, marginY As Integer '原点（プリンタの余白）
+        Dim gX, gY As Single '写真の位置（1枚取りの値をL判に換算）
+        Dim gW, gH As Single '写真の大きさ（同上）
 
 
         If startFlug = False Then
@@ -96,28 +96,28 @@ Partial Public Class Form1
             ' this layout depends on the current default printer.
             If RadioButton9.Checked Then
                 '原点確定
-                wad = PrintDocument1.DefaultPageSettings.HardMarginX
-                hed = PrintDocument1.DefaultPageSettings.HardMarginY
+                marginX = PrintDocument1.DefaultPageSettings.HardMarginX
+                marginY = PrintDocument1.DefaultPageSettings.HardMarginY
                 '印刷可能領域取得
-                areaTop = PrintDocument1.DefaultPageSettings.PrintableArea.Width
-                areaLeft = PrintDocument1.DefaultPageSettings.PrintableArea.Height
+                areaWidth = PrintDocument1.DefaultPageSettings.PrintableArea.Width
+                areaHeight = PrintDocument1.DefaultPageSettings.PrintableArea.Height
                 '本文の座標はフリー用なので、指定の値を変換
-                wideSize = CInt(strGazo_list(5, gazo_No)) / 2.088
-                nagato = CInt(strGazo_list(6, gazo_No)) / 2.194
-                mojiLeft = CInt(strGazo_list(3, gazo_No)) / 2.088
-                mojiTop = CInt(strGazo_list(4, gazo_No)) / 2.194
+                gX = CInt(strGazo_list(5, gazo_No)) / 2.088
+                gY = CInt(strGazo_list(6, gazo_No)) / 2.194
+                gW = CInt(strGazo_list(3, gazo_No)) / 2.088
+                gH = CInt(strGazo_list(4, gazo_No)) / 2.194
 
                 If File.Exists(d_Path & "\" & strGazo_list(0, gazo_No)) Then
-                    Dim gazoPass As New Bitmap(IO.Path.Combine(d_Path, strGazo_list(0, gazo_No)))
+                    Dim gazoBmp As New Bitmap(IO.Path.Combine(d_Path, strGazo_list(0, gazo_No)))
                     ' Stored position and size (rows 3 to 6) are used when ghenkei_Flug is set or
                     ' row 7 lies outside 1.25 to 1.65. Otherwise the photo fills the cell.
                     ' Single.Parse follows the current culture and throws on non-numeric text.
                     If ghenkei_Flug = True Or (Single.Parse(strGazo_list(7, gazo_No)) > 1.65 OrElse Single.Parse(strGazo_list(7, gazo_No)) < 1.25) Then
-                        gra.DrawImage(gazoPass, (wad + intSize + wideSize) * sinKakudai, (hed + intSize + nagato) * sinKakudai, (mojiLeft - intSize * 2 - (500 - areaLeft)) * sinKakudai, (mojiTop - intSize * 2 - (350 - areaTop)) * sinKakudai)
+                        gra.DrawImage(gazoBmp, (marginX + intSize + gX) * sinKakudai, (marginY + intSize + gY) * sinKakudai, (gW - intSize * 2 - (500 - areaHeight)) * sinKakudai, (gH - intSize * 2 - (350 - areaWidth)) * sinKakudai)
                     Else
-                        gra.DrawImage(gazoPass, (PrintDocument1.DefaultPageSettings.HardMarginY + intSize) * sinKakudai, (PrintDocument1.DefaultPageSettings.HardMarginX + intSize) * sinKakudai, (PrintDocument1.DefaultPageSettings.PrintableArea.Height - intSize * 2) * sinKakudai, (PrintDocument1.DefaultPageSettings.PrintableArea.Width - intSize * 2) * sinKakudai)
+                        gra.DrawImage(gazoBmp, (PrintDocument1.DefaultPageSettings.HardMarginY + intSize) * sinKakudai, (PrintDocument1.DefaultPageSettings.HardMarginX + intSize) * sinKakudai, (PrintDocument1.DefaultPageSettings.PrintableArea.Height - intSize * 2) * sinKakudai, (PrintDocument1.DefaultPageSettings.PrintableArea.Width - intSize * 2) * sinKakudai)
                     End If
-                    gazoPass.Dispose()
+                    gazoBmp.Dispose()
                 End If
                 ' "枠なし_99" means no frame. Names starting with "w" go through getImage. Any other
                 ' name is opened as an image file path.
@@ -125,42 +125,42 @@ Partial Public Class Form1
                     If waku_Name.StartsWith("w") Then
                         ' The frame is drawn after the photo so it lies over it. The file name is
                         ' drawn after the frame so it stays visible.
-                        Dim waku As New Bitmap(getImage(waku_Name))
-                        gra.DrawImage(waku, wad * sinKakudai, hed * sinKakudai, (500 - wad * 2) * sinKakudai, (350 - hed * 2) * sinKakudai)
-                        waku.Dispose()
+                        Dim wakuBmp As New Bitmap(getImage(waku_Name))
+                        gra.DrawImage(wakuBmp, marginX * sinKakudai, marginY * sinKakudai, (500 - marginX * 2) * sinKakudai, (350 - marginY * 2) * sinKakudai)
+                        wakuBmp.Dispose()
                     Else
-                        Dim waku As New Bitmap(waku_Name)
-                        gra.DrawImage(waku, wad * sinKakudai, hed * sinKakudai, (500 - wad * 2) * sinKakudai, (350 - hed * 2) * sinKakudai)
-                        waku.Dispose()
+                        Dim wakuBmp As New Bitmap(waku_Name)
+                        gra.DrawImage(wakuBmp, marginX * sinKakudai, marginY * sinKakudai, (500 - marginX * 2) * sinKakudai, (350 - marginY * 2) * sinKakudai)
+                        wakuBmp.Dispose()
                     End If
                 End If
                 If CheckBox1.Checked Then
-                    gra.DrawString(strGazo_list(0, gazo_No), fnt, myBrush, (wad + intSize + wideSize) * sinKakudai, (hed + intSize + nagato) * sinKakudai)
+                    gra.DrawString(strGazo_list(0, gazo_No), fnt, myBrush, (marginX + intSize + gX) * sinKakudai, (marginY + intSize + gY) * sinKakudai)
                 End If
                 ' The 9 is subtracted after scaling, so it does not grow with the scale.
-                gra.DrawString(TextBox1.Text, fnt, myBrush, 350 * sinKakudai, (wad + areaTop) * sinKakudai - 9)
-                gra.DrawString(TextBox2.Text, fnt, myBrush, 40 * sinKakudai, (wad + areaTop) * sinKakudai - 9)
+                gra.DrawString(TextBox1.Text, fnt, myBrush, 350 * sinKakudai, (marginX + areaWidth) * sinKakudai - 9)
+                gra.DrawString(TextBox2.Text, fnt, myBrush, 40 * sinKakudai, (marginX + areaWidth) * sinKakudai - 9)
 
             ElseIf RadioButton1.Checked Then
                 If File.Exists(d_Path & "\" & strGazo_list(0, gazo_No)) Then
-                    Dim gazoPass As New Bitmap(IO.Path.Combine(d_Path, strGazo_list(0, gazo_No)))
+                    Dim gazoBmp As New Bitmap(IO.Path.Combine(d_Path, strGazo_list(0, gazo_No)))
                     If ghenkei_Flug = True Or (Single.Parse(strGazo_list(7, gazo_No)) > 1.65 OrElse Single.Parse(strGazo_list(7, gazo_No)) < 1.25) Then
-                        gra.DrawImage(gazoPass, (56 + intSize + CInt(strGazo_list(5, gazo_No))) * sinKakudai, (20 + intSize + CInt(strGazo_list(6, gazo_No))) * sinKakudai, (CInt(strGazo_list(3, gazo_No)) - intSize * 2) * sinKakudai, (CInt(strGazo_list(4, gazo_No)) - intSize * 2) * sinKakudai)
+                        gra.DrawImage(gazoBmp, (56 + intSize + CInt(strGazo_list(5, gazo_No))) * sinKakudai, (20 + intSize + CInt(strGazo_list(6, gazo_No))) * sinKakudai, (CInt(strGazo_list(3, gazo_No)) - intSize * 2) * sinKakudai, (CInt(strGazo_list(4, gazo_No)) - intSize * 2) * sinKakudai)
                     Else
-                        gra.DrawImage(gazoPass, (56 + intSize) * sinKakudai, (20 + intSize) * sinKakudai, (1044 - intSize * 2) * sinKakudai, (768 - intSize * 2) * sinKakudai)
+                        gra.DrawImage(gazoBmp, (56 + intSize) * sinKakudai, (20 + intSize) * sinKakudai, (1044 - intSize * 2) * sinKakudai, (768 - intSize * 2) * sinKakudai)
                     End If
-                    gazoPass.Dispose()
+                    gazoBmp.Dispose()
                 End If
                 If waku_Name <> "枠なし_99" Then
                     If waku_Name.StartsWith("w") Then
-                        Dim waku As New Bitmap(getImage(waku_Name))
-                        gra.DrawImage(waku, 56 * sinKakudai, 20 * sinKakudai, 1044 * sinKakudai, 768 * sinKakudai)
-                        waku.Dispose()
+                        Dim wakuBmp As New Bitmap(getImage(waku_Name))
+                        gra.DrawImage(wakuBmp, 56 * sinKakudai, 20 * sinKakudai, 1044 * sinKakudai, 768 * sinKakudai)
+                        wakuBmp.Dispose()
 
                     Else
-                        Dim waku As New Bitmap(waku_Name)
-                        gra.DrawImage(waku, 56 * sinKakudai, 20 * sinKakudai, 1044 * sinKakudai, 768 * sinKakudai)
-                        waku.Dispose()
+                        Dim wakuBmp As New Bitmap(waku_Name)
+                        gra.DrawImage(wakuBmp, 56 * sinKakudai, 20 * sinKakudai, 1044 * sinKakudai, 768 * sinKakudai)
+                        wakuBmp.Dispose()
                     End If
                 End If
                 ' No_hyoji hides the file name, captions and page number only in the one-per-page
@@ -187,27 +187,27 @@ Partial Public Class Form1
                         ' the next lower slot searches for that same number.
                         If CInt(strGazo_list(2, gazo_No)) - sabun = CInt(strGazo_list(2, o)) Then
                             If File.Exists(d_Path & "\" & strGazo_list(0, o)) Then
-                                Dim gazoPass As New Bitmap(IO.Path.Combine(d_Path, strGazo_list(0, o)))
+                                Dim gazoBmp As New Bitmap(IO.Path.Combine(d_Path, strGazo_list(0, o)))
                                 If ghenkei_Flug = True Or (Single.Parse(strGazo_list(7, o)) > 1.65 OrElse Single.Parse(strGazo_list(7, o)) < 1.25) Then
                                     ' 0.72 scales one-per-page values to the 752 x 552 cell: 1044
                                     ' * 0.72 is about 752, and 768 * 0.72 is about 552. 0.494
                                     ' gives 516 x 380, and 0.353 gives 368 x 272.
-                                    gra.DrawImage(gazoPass, (f_jYun2X(j2) + intSize + CInt(CDbl(strGazo_list(5, o)) * 0.72)) * sinKakudai, (f_jYun2Y(j2) + intSize + CInt(CDbl(strGazo_list(6, o)) * 0.72)) * sinKakudai, (CInt(CDbl(strGazo_list(3, o)) * 0.72) - intSize * 2) * sinKakudai, (CInt(CDbl(strGazo_list(4, o)) * 0.72) - intSize * 2) * sinKakudai)
+                                    gra.DrawImage(gazoBmp, (f_jYun2X(j2) + intSize + CInt(CDbl(strGazo_list(5, o)) * 0.72)) * sinKakudai, (f_jYun2Y(j2) + intSize + CInt(CDbl(strGazo_list(6, o)) * 0.72)) * sinKakudai, (CInt(CDbl(strGazo_list(3, o)) * 0.72) - intSize * 2) * sinKakudai, (CInt(CDbl(strGazo_list(4, o)) * 0.72) - intSize * 2) * sinKakudai)
                                 Else
-                                    gra.DrawImage(gazoPass, (f_jYun2X(j2) + intSize) * sinKakudai, (f_jYun2Y(j2) + intSize) * sinKakudai, (752 - intSize * 2) * sinKakudai, (552 - intSize * 2) * sinKakudai)
+                                    gra.DrawImage(gazoBmp, (f_jYun2X(j2) + intSize) * sinKakudai, (f_jYun2Y(j2) + intSize) * sinKakudai, (752 - intSize * 2) * sinKakudai, (552 - intSize * 2) * sinKakudai)
                                 End If
-                                gazoPass.Dispose()
+                                gazoBmp.Dispose()
                             End If
 
                             If waku_Name <> "枠なし_99" Then
                                 If waku_Name.StartsWith("w") Then
-                                    Dim waku As New Bitmap(getImage(waku_Name))
-                                    gra.DrawImage(waku, f_jYun2X(j2) * sinKakudai, f_jYun2Y(j2) * sinKakudai, 752 * sinKakudai, 552 * sinKakudai)
-                                    waku.Dispose()
+                                    Dim wakuBmp As New Bitmap(getImage(waku_Name))
+                                    gra.DrawImage(wakuBmp, f_jYun2X(j2) * sinKakudai, f_jYun2Y(j2) * sinKakudai, 752 * sinKakudai, 552 * sinKakudai)
+                                    wakuBmp.Dispose()
                                 Else
-                                    Dim waku As New Bitmap(waku_Name)
-                                    gra.DrawImage(waku, f_jYun2X(j2) * sinKakudai, f_jYun2Y(j2) * sinKakudai, 752 * sinKakudai, 552 * sinKakudai)
-                                    waku.Dispose()
+                                    Dim wakuBmp As New Bitmap(waku_Name)
+                                    gra.DrawImage(wakuBmp, f_jYun2X(j2) * sinKakudai, f_jYun2Y(j2) * sinKakudai, 752 * sinKakudai, 552 * sinKakudai)
+                                    wakuBmp.Dispose()
                                 End If
                             End If
                             If CheckBox1.Checked Then
@@ -232,24 +232,24 @@ Partial Public Class Form1
                     For o As Integer = 0 To UBound(strGazo_list, 2)
                         If CInt(strGazo_list(2, gazo_No)) - sabun = CInt(strGazo_list(2, o)) Then
                             If File.Exists(d_Path & "\" & strGazo_list(0, o)) Then
-                                Dim gazoPass As New Bitmap(IO.Path.Combine(d_Path, strGazo_list(0, o)))
+                                Dim gazoBmp As New Bitmap(IO.Path.Combine(d_Path, strGazo_list(0, o)))
                                 If ghenkei_Flug = True Or (Single.Parse(strGazo_list(7, o)) > 1.65 OrElse Single.Parse(strGazo_list(7, o)) < 1.25) Then
-                                    gra.DrawImage(gazoPass, (f_jYunX(j2) + intSize + CInt(CDbl(strGazo_list(5, o)) * 0.494)) * sinKakudai, (f_jYunY(j2) + intSize + CInt(CDbl(strGazo_list(6, o)) * 0.494)) * sinKakudai, (CInt(CDbl(strGazo_list(3, o)) * 0.494) - intSize * 2) * sinKakudai, (CInt(CDbl(strGazo_list(4, o)) * 0.494) - intSize * 2) * sinKakudai)
+                                    gra.DrawImage(gazoBmp, (f_jYunX(j2) + intSize + CInt(CDbl(strGazo_list(5, o)) * 0.494)) * sinKakudai, (f_jYunY(j2) + intSize + CInt(CDbl(strGazo_list(6, o)) * 0.494)) * sinKakudai, (CInt(CDbl(strGazo_list(3, o)) * 0.494) - intSize * 2) * sinKakudai, (CInt(CDbl(strGazo_list(4, o)) * 0.494) - intSize * 2) * sinKakudai)
                                 Else
-                                    gra.DrawImage(gazoPass, (f_jYunX(j2) + intSize) * sinKakudai, (f_jYunY(j2) + intSize) * sinKakudai, (516 - intSize * 2) * sinKakudai, (380 - intSize * 2) * sinKakudai)
+                                    gra.DrawImage(gazoBmp, (f_jYunX(j2) + intSize) * sinKakudai, (f_jYunY(j2) + intSize) * sinKakudai, (516 - intSize * 2) * sinKakudai, (380 - intSize * 2) * sinKakudai)
                                 End If
-                                gazoPass.Dispose()
+                                gazoBmp.Dispose()
                             End If
 
                             If waku_Name <> "枠なし_99" Then
                                 If waku_Name.StartsWith("w") Then
-                                    Dim waku As New Bitmap(getImage(waku_Name))
-                                    gra.DrawImage(waku, f_jYunX(j2) * sinKakudai, f_jYunY(j2) * sinKakudai, 516 * sinKakudai, 380 * sinKakudai)
-                                    waku.Dispose()
+                                    Dim wakuBmp As New Bitmap(getImage(waku_Name))
+                                    gra.DrawImage(wakuBmp, f_jYunX(j2) * sinKakudai, f_jYunY(j2) * sinKakudai, 516 * sinKakudai, 380 * sinKakudai)
+                                    wakuBmp.Dispose()
                                 Else
-                                    Dim waku As New Bitmap(waku_Name)
-                                    gra.DrawImage(waku, f_jYunX(j2) * sinKakudai, f_jYunY(j2) * sinKakudai, 516 * sinKakudai, 380 * sinKakudai)
-                                    waku.Dispose()
+                                    Dim wakuBmp As New Bitmap(waku_Name)
+                                    gra.DrawImage(wakuBmp, f_jYunX(j2) * sinKakudai, f_jYunY(j2) * sinKakudai, 516 * sinKakudai, 380 * sinKakudai)
+                                    wakuBmp.Dispose()
                                 End If
                             End If
                             If CheckBox1.Checked Then
@@ -272,24 +272,24 @@ Partial Public Class Form1
                     For o As Integer = 0 To UBound(strGazo_list, 2)
                         If CInt(strGazo_list(2, gazo_No)) - sabun = CInt(strGazo_list(2, o)) Then
                             If File.Exists(d_Path & "\" & strGazo_list(0, o)) Then
-                                Dim gazoPass As New Bitmap(IO.Path.Combine(d_Path, strGazo_list(0, o)))
+                                Dim gazoBmp As New Bitmap(IO.Path.Combine(d_Path, strGazo_list(0, o)))
                                 If ghenkei_Flug = True Or (Single.Parse(strGazo_list(7, o)) > 1.65 OrElse Single.Parse(strGazo_list(7, o)) < 1.25) Then
-                                    gra.DrawImage(gazoPass, (f_jYun8X(j2) + intSize + CInt(CDbl(strGazo_list(5, o)) * 0.353)) * sinKakudai, (f_jYun8Y(j2) + intSize + CInt(CDbl(strGazo_list(6, o)) * 0.353)) * sinKakudai, (CInt(CDbl(strGazo_list(3, o)) * 0.353) - intSize * 2) * sinKakudai, (CInt(CDbl(strGazo_list(4, o)) * 0.353) - intSize * 2) * sinKakudai)
+                                    gra.DrawImage(gazoBmp, (f_jYun8X(j2) + intSize + CInt(CDbl(strGazo_list(5, o)) * 0.353)) * sinKakudai, (f_jYun8Y(j2) + intSize + CInt(CDbl(strGazo_list(6, o)) * 0.353)) * sinKakudai, (CInt(CDbl(strGazo_list(3, o)) * 0.353) - intSize * 2) * sinKakudai, (CInt(CDbl(strGazo_list(4, o)) * 0.353) - intSize * 2) * sinKakudai)
                                 Else
-                                    gra.DrawImage(gazoPass, (f_jYun8X(j2) + intSize) * sinKakudai, (f_jYun8Y(j2) + intSize) * sinKakudai, (368 - intSize * 2) * sinKakudai, (272 - intSize * 2) * sinKakudai)
+                                    gra.DrawImage(gazoBmp, (f_jYun8X(j2) + intSize) * sinKakudai, (f_jYun8Y(j2) + intSize) * sinKakudai, (368 - intSize * 2) * sinKakudai, (272 - intSize * 2) * sinKakudai)
                                 End If
-                                gazoPass.Dispose()
+                                gazoBmp.Dispose()
                             End If
 
                             If waku_Name <> "枠なし_99" Then
                                 If waku_Name.StartsWith("w") Then
-                                    Dim waku As New Bitmap(getImage(waku_Name))
-                                    gra.DrawImage(waku, f_jYun8X(j2) * sinKakudai, f_jYun8Y(j2) * sinKakudai, 368 * sinKakudai, 272 * sinKakudai)
-                                    waku.Dispose()
+                                    Dim wakuBmp As New Bitmap(getImage(waku_Name))
+                                    gra.DrawImage(wakuBmp, f_jYun8X(j2) * sinKakudai, f_jYun8Y(j2) * sinKakudai, 368 * sinKakudai, 272 * sinKakudai)
+                                    wakuBmp.Dispose()
                                 Else
-                                    Dim waku As New Bitmap(waku_Name)
-                                    gra.DrawImage(waku, f_jYun8X(j2) * sinKakudai, f_jYun8Y(j2) * sinKakudai, 368 * sinKakudai, 272 * sinKakudai)
-                                    waku.Dispose()
+                                    Dim wakuBmp As New Bitmap(waku_Name)
+                                    gra.DrawImage(wakuBmp, f_jYun8X(j2) * sinKakudai, f_jYun8Y(j2) * sinKakudai, 368 * sinKakudai, 272 * sinKakudai)
+                                    wakuBmp.Dispose()
                                 End If
                             End If
                             If CheckBox1.Checked Then

@@ -65,18 +65,18 @@ Partial Public Class Form1
         ' integer division below divides by zero and the Catch shows the message.
         nowPage = CShort(Math.Ceiling(Start_print_N / toriSuu) * toriSuu)
 
-        ' Only rows with a non-zero number in column 2 are counted, and tmpMax1 keeps the highest
+        ' Only rows with a non-zero number in column 2 are counted, and bangouMax keeps the highest
         ' number. Every column 2 entry must convert with CInt or the page fails.
-        Dim tmp As Integer = 0
-        Dim tmpMax1 As Integer = 0
+        Dim bangouSuu As Integer = 0
+        Dim bangouMax As Integer = 0
         ' 配列の各行の添字に対して繰り返す
         For j = 0 To UBound(strGazo_list, 2)
             ' 配列の各要素に対して繰り返す
             If CInt(strGazo_list(2, j)) <> 0 Then
-                tmp = tmp + 1
+                bangouSuu = bangouSuu + 1
             End If
-            If tmpMax1 < CInt(strGazo_list(2, j)) Then
-                tmpMax1 = CInt(strGazo_list(2, j))
+            If bangouMax < CInt(strGazo_list(2, j)) Then
+                bangouMax = CInt(strGazo_list(2, j))
             End If
         Next j
 
@@ -84,10 +84,10 @@ Partial Public Class Form1
 
         Dim Amariho1 As Short
         ' Splits the numbered photos into full sheets of toriSuu, counted from the first printed
-        ' sheet, and a remainder. For example, tmp 10 with toriSuu 4 and nowPage 8 gives 1 full
-        ' page (sheet 2) and 2 photos left over.
-        temp_yun1 = CShort((tmp - nowPage + toriSuu) \ toriSuu)
-        Amariho1 = CShort(tmp Mod toriSuu)
+        ' sheet, and a remainder. For example, bangouSuu 10 with toriSuu 4 and nowPage 8 gives 1
+        ' full page (sheet 2) and 2 photos left over.
+        temp_yun1 = CShort((bangouSuu - nowPage + toriSuu) \ toriSuu)
+        Amariho1 = CShort(bangouSuu Mod toriSuu)
 
         ' count is nowPage on the first page and grows by toriSuu on each page after it. With
         ' nowPage 4 and toriSuu 2 it is 4, then 6, and i becomes the row whose number (column 2)
@@ -101,7 +101,7 @@ Partial Public Class Form1
                 ' number. The search runs from the end, so the last such row wins.
                 If Amariho1 > 0 Then
                     For jj As Integer = UBound(strGazo_list, 2) To 0 Step -1
-                        If CInt(strGazo_list(2, jj)) = tmpMax1 Then i = CShort(jj) : Exit For
+                        If CInt(strGazo_list(2, jj)) = bangouMax Then i = CShort(jj) : Exit For
                     Next jj
                     Exit For
                 End If
@@ -127,56 +127,56 @@ Partial Public Class Form1
         Try
             ''''用紙設定を取得する
             If RadioButton9.Checked = True Then
-                Dim x1 As Integer = CInt(PrintDocument1.DefaultPageSettings.HardMarginX)
-                Dim y2_ As Integer = CInt(PrintDocument1.DefaultPageSettings.HardMarginY)
-                Dim w As Integer = CInt(PrintDocument1.DefaultPageSettings.PrintableArea.Width)
-                Dim h As Integer = CInt(PrintDocument1.DefaultPageSettings.PrintableArea.Height)
+                Dim marginX As Integer = CInt(PrintDocument1.DefaultPageSettings.HardMarginX)
+                Dim marginY As Integer = CInt(PrintDocument1.DefaultPageSettings.HardMarginY)
+                Dim areaWidth As Integer = CInt(PrintDocument1.DefaultPageSettings.PrintableArea.Width)
+                Dim areaHeight As Integer = CInt(PrintDocument1.DefaultPageSettings.PrintableArea.Height)
                 '次に画像の大きさ（Orijinarサイズ）
                 Dim gX As Single = CInt(strGazo_list(5, i)) / 2.088
                 ' These factors map the one-up measurements onto the 500 by 350 single sheet: 1044
                 ' / 2.088 = 500 and 768 / 2.194 ≈ 350.
                 Dim gY As Single = CInt(strGazo_list(6, i)) / 2.194
                 '次に画像の大きさ（作成サイズ）
-                Dim w1 As Single = CInt(strGazo_list(3, i)) / 2.088
-                Dim h1 As Single = CInt(strGazo_list(4, i)) / 2.194
+                Dim gW As Single = CInt(strGazo_list(3, i)) / 2.088
+                Dim gH As Single = CInt(strGazo_list(4, i)) / 2.194
 
                 ' A missing file only skips the photo; the frame, file name and footer text are
                 ' still drawn.
                 If System.IO.File.Exists(d_Path + "\" + strGazo_list(0, i)) Then
-                    Dim bmp_ As New Bitmap(IO.Path.Combine(d_Path, strGazo_list(0, i)))
+                    Dim gazoBmp As New Bitmap(IO.Path.Combine(d_Path, strGazo_list(0, i)))
                     ' Column 7 is parsed even when ghenkei_Flug is set, because Or evaluates both
                     ' sides, so it must always hold a number. A value from 1.25 to 1.65 fills the
                     ' fixed slot. Anything else, or ghenkei_Flug, uses the stored offset (columns
                     ' 5 and 6) and size (columns 3 and 4).
                     If ghenkei_Flug = True Or (Single.Parse(strGazo_list(7, i)) > 1.65 OrElse Single.Parse(strGazo_list(7, i)) < 1.25) Then
 
-                        e.Graphics.DrawImage(bmp_, (x1 + intSize + gX) * sinKakudai, (y2_ + intSize + gY) * sinKakudai, (w1 - intSize * 2 - (500 - w)) * sinKakudai, (h1 - intSize * 2 - (350 - h)) * sinKakudai)
+                        e.Graphics.DrawImage(gazoBmp, (marginX + intSize + gX) * sinKakudai, (marginY + intSize + gY) * sinKakudai, (gW - intSize * 2 - (500 - areaWidth)) * sinKakudai, (gH - intSize * 2 - (350 - areaHeight)) * sinKakudai)
                     Else
-                        e.Graphics.DrawImage(bmp_, (x1 + intSize) * sinKakudai, (y2_ + intSize) * sinKakudai, (500 - intSize * 2 - x1 * 2) * sinKakudai, (350 - intSize * 2 - y2_ * 2) * sinKakudai)
+                        e.Graphics.DrawImage(gazoBmp, (marginX + intSize) * sinKakudai, (marginY + intSize) * sinKakudai, (500 - intSize * 2 - marginX * 2) * sinKakudai, (350 - intSize * 2 - marginY * 2) * sinKakudai)
                     End If
                     ' Disposing right after drawing releases the image file before the next one is
                     ' opened.
-                    bmp_.Dispose()
+                    gazoBmp.Dispose()
                 End If
                 '枠の設定
                 'No.0
                 If waku_Name = "枠なし_99" Then
-                ElseIf waku_Name.StartsWith("w") Then
-                    ' "枠なし_99" means no frame, names starting with "w" go through getImage, and
+                ElseIf waku_Name.StartsWith("areaWidth") Then
+                    ' "枠なし_99" means no frame, names starting with "areaWidth" go through getImage, and
                     ' anything else is opened as a file path. The frame is drawn after the photo,
                     ' over the whole slot, without the intSize inset.
-                    Dim bx_ As New Bitmap(getImage(waku_Name))
+                    Dim wakuBmp As New Bitmap(getImage(waku_Name))
                     ' The frame spans 500 by 350 less the hard margin on both sides.
-                    e.Graphics.DrawImage(bx_, x1 * sinKakudai, y2_ * sinKakudai, (500 - x1 * 2) * sinKakudai, (350 - y2_ * 2) * sinKakudai)
-                    bx_.Dispose()
+                    e.Graphics.DrawImage(wakuBmp, marginX * sinKakudai, marginY * sinKakudai, (500 - marginX * 2) * sinKakudai, (350 - marginY * 2) * sinKakudai)
+                    wakuBmp.Dispose()
                 Else
-                    Dim bx_ As New Bitmap(waku_Name)
-                    e.Graphics.DrawImage(bx_, x1 * sinKakudai, y2_ * sinKakudai, (500 - x1 * 2) * sinKakudai, (350 - y2_ * 2) * sinKakudai)
-                    bx_.Dispose()
+                    Dim wakuBmp As New Bitmap(waku_Name)
+                    e.Graphics.DrawImage(wakuBmp, marginX * sinKakudai, marginY * sinKakudai, (500 - marginX * 2) * sinKakudai, (350 - marginY * 2) * sinKakudai)
+                    wakuBmp.Dispose()
                 End If
                 'ファイル名の印刷
                 If CheckBox1.Checked = True Then
-                    e.Graphics.DrawString(strGazo_list(0, i), fo, brush1, (x1 + intSize + gX) * sinKakudai, (y2_ + intSize + gY) * sinKakudai)
+                    e.Graphics.DrawString(strGazo_list(0, i), fo, brush1, (marginX + intSize + gX) * sinKakudai, (marginY + intSize + gY) * sinKakudai)
                 End If
                 '校正日付、（校正者印）
                 e.Graphics.DrawString(TextBox1.Text, fo, brush1, 350 * sinKakudai, y2 * sinKakudai)
@@ -185,27 +185,27 @@ Partial Public Class Form1
             ElseIf RadioButton1.Checked = True Then
 
                 If System.IO.File.Exists(d_Path + "\" + strGazo_list(0, i)) Then
-                    Dim bmp_ As New Bitmap(IO.Path.Combine(d_Path, strGazo_list(0, i)))
+                    Dim gazoBmp As New Bitmap(IO.Path.Combine(d_Path, strGazo_list(0, i)))
                     If ghenkei_Flug = True Or (Single.Parse(strGazo_list(7, i)) > 1.65 OrElse Single.Parse(strGazo_list(7, i)) < 1.25) Then
 
-                        e.Graphics.DrawImage(bmp_, (56 + intSize + CInt(strGazo_list(5, i))) * sinKakudai, (20 + intSize + CInt(strGazo_list(6, i))) * sinKakudai, (CInt(strGazo_list(3, i)) - intSize * 2) * sinKakudai, (CInt(strGazo_list(4, i)) - intSize * 2) * sinKakudai)
+                        e.Graphics.DrawImage(gazoBmp, (56 + intSize + CInt(strGazo_list(5, i))) * sinKakudai, (20 + intSize + CInt(strGazo_list(6, i))) * sinKakudai, (CInt(strGazo_list(3, i)) - intSize * 2) * sinKakudai, (CInt(strGazo_list(4, i)) - intSize * 2) * sinKakudai)
                     Else
                         'A4サイズ=1160×820
-                        e.Graphics.DrawImage(bmp_, (56 + intSize) * sinKakudai, (20 + intSize) * sinKakudai, (1044 - intSize * 2) * sinKakudai, (768 - intSize * 2) * sinKakudai)
+                        e.Graphics.DrawImage(gazoBmp, (56 + intSize) * sinKakudai, (20 + intSize) * sinKakudai, (1044 - intSize * 2) * sinKakudai, (768 - intSize * 2) * sinKakudai)
                     End If
-                    bmp_.Dispose()
+                    gazoBmp.Dispose()
                 End If
                 '枠の設定	
                 'No.1
                 If waku_Name = "枠なし_99" Then
                 ElseIf waku_Name.StartsWith("w") Then
-                    Dim bx_ As New Bitmap(getImage(waku_Name))
-                    e.Graphics.DrawImage(bx_, 56 * sinKakudai, 20 * sinKakudai, 1044 * sinKakudai, 768 * sinKakudai)
-                    bx_.Dispose()
+                    Dim wakuBmp As New Bitmap(getImage(waku_Name))
+                    e.Graphics.DrawImage(wakuBmp, 56 * sinKakudai, 20 * sinKakudai, 1044 * sinKakudai, 768 * sinKakudai)
+                    wakuBmp.Dispose()
                 Else
-                    Dim bx_ As New Bitmap(waku_Name)
-                    e.Graphics.DrawImage(bx_, 56 * sinKakudai, 20 * sinKakudai, 1044 * sinKakudai, 768 * sinKakudai)
-                    bx_.Dispose()
+                    Dim wakuBmp As New Bitmap(waku_Name)
+                    e.Graphics.DrawImage(wakuBmp, 56 * sinKakudai, 20 * sinKakudai, 1044 * sinKakudai, 768 * sinKakudai)
+                    wakuBmp.Dispose()
                 End If
 
                 'ファイル名の印刷
@@ -236,27 +236,27 @@ Partial Public Class Form1
                         ' 配列の各要素に対して繰り返す
                         If CInt(strGazo_list(2, i)) - a_temp = CInt(strGazo_list(2, j)) Then
                             If System.IO.File.Exists(d_Path + "\" + strGazo_list(0, j)) Then
-                                Dim bmp_ As New Bitmap(IO.Path.Combine(d_Path, strGazo_list(0, j)))
+                                Dim gazoBmp As New Bitmap(IO.Path.Combine(d_Path, strGazo_list(0, j)))
                                 If ghenkei_Flug = True Or (Single.Parse(strGazo_list(7, j)) > 1.65 OrElse Single.Parse(strGazo_list(7, j)) < 1.25) Then
                                     ' The stored sizes are measured on the 1044 by 768 one-up
                                     ' slot. 0.72 shrinks them to the 752 by 552 two-up slot (1044
                                     ' × 0.72 ≈ 752, 768 × 0.72 ≈ 553).
-                                    e.Graphics.DrawImage(bmp_, (f_jYun2X(ii) + intSize + CInt(CDbl(strGazo_list(5, j)) * 0.72)) * sinKakudai, (f_jYun2Y(ii) + intSize + CInt(CDbl(strGazo_list(6, j)) * 0.72)) * sinKakudai, (CInt(CDbl(strGazo_list(3, j)) * 0.72) - intSize * 2) * sinKakudai, (CInt(CDbl(strGazo_list(4, j)) * 0.72) - intSize * 2) * sinKakudai)
+                                    e.Graphics.DrawImage(gazoBmp, (f_jYun2X(ii) + intSize + CInt(CDbl(strGazo_list(5, j)) * 0.72)) * sinKakudai, (f_jYun2Y(ii) + intSize + CInt(CDbl(strGazo_list(6, j)) * 0.72)) * sinKakudai, (CInt(CDbl(strGazo_list(3, j)) * 0.72) - intSize * 2) * sinKakudai, (CInt(CDbl(strGazo_list(4, j)) * 0.72) - intSize * 2) * sinKakudai)
                                 Else
-                                    e.Graphics.DrawImage(bmp_, (f_jYun2X(ii) + intSize) * sinKakudai, (f_jYun2Y(ii) + intSize) * sinKakudai, (752 - intSize * 2) * sinKakudai, (552 - intSize * 2) * sinKakudai)
+                                    e.Graphics.DrawImage(gazoBmp, (f_jYun2X(ii) + intSize) * sinKakudai, (f_jYun2Y(ii) + intSize) * sinKakudai, (752 - intSize * 2) * sinKakudai, (552 - intSize * 2) * sinKakudai)
                                 End If
-                                bmp_.Dispose()
+                                gazoBmp.Dispose()
                             End If
                             '枠の設定(No.2)
                             If waku_Name = "枠なし_99" Then
                             ElseIf waku_Name.StartsWith("w") Then
-                                Dim bx_ As New Bitmap(getImage(waku_Name))
-                                e.Graphics.DrawImage(bx_, f_jYun2X(ii) * sinKakudai, f_jYun2Y(ii) * sinKakudai, 752 * sinKakudai, 552 * sinKakudai)
-                                bx_.Dispose()
+                                Dim wakuBmp As New Bitmap(getImage(waku_Name))
+                                e.Graphics.DrawImage(wakuBmp, f_jYun2X(ii) * sinKakudai, f_jYun2Y(ii) * sinKakudai, 752 * sinKakudai, 552 * sinKakudai)
+                                wakuBmp.Dispose()
                             Else
-                                Dim bx_ As New Bitmap(waku_Name)
-                                e.Graphics.DrawImage(bx_, f_jYun2X(ii) * sinKakudai, f_jYun2Y(ii) * sinKakudai, 752 * sinKakudai, 552 * sinKakudai)
-                                bx_.Dispose()
+                                Dim wakuBmp As New Bitmap(waku_Name)
+                                e.Graphics.DrawImage(wakuBmp, f_jYun2X(ii) * sinKakudai, f_jYun2Y(ii) * sinKakudai, 752 * sinKakudai, 552 * sinKakudai)
+                                wakuBmp.Dispose()
                             End If
 
                             If CheckBox1.Checked = True Then
@@ -290,26 +290,26 @@ Partial Public Class Form1
                         ' 配列の各要素に対して繰り返す
                         If CInt(strGazo_list(2, i)) - a_temp = CInt(strGazo_list(2, j)) Then
                             If System.IO.File.Exists(d_Path + "\" + strGazo_list(0, j)) Then
-                                Dim bmp_ As New Bitmap(IO.Path.Combine(d_Path, strGazo_list(0, j)))
+                                Dim gazoBmp As New Bitmap(IO.Path.Combine(d_Path, strGazo_list(0, j)))
                                 If ghenkei_Flug = True Or (Single.Parse(strGazo_list(7, j)) > 1.65 OrElse Single.Parse(strGazo_list(7, j)) < 1.25) Then
                                     ' 0.494 maps the one-up measurements to the 516 by 380 four-up
                                     ' slot (1044 × 0.494 ≈ 516, 768 × 0.494 ≈ 379).
-                                    e.Graphics.DrawImage(bmp_, (f_jYunX(ii) + intSize + CInt(CDbl(strGazo_list(5, j)) * 0.494)) * sinKakudai, (f_jYunY(ii) + intSize + CInt(CDbl(strGazo_list(6, j)) * 0.494)) * sinKakudai, (CInt(CDbl(strGazo_list(3, j)) * 0.494) - intSize * 2) * sinKakudai, (CInt(CDbl(strGazo_list(4, j)) * 0.494) - intSize * 2) * sinKakudai)
+                                    e.Graphics.DrawImage(gazoBmp, (f_jYunX(ii) + intSize + CInt(CDbl(strGazo_list(5, j)) * 0.494)) * sinKakudai, (f_jYunY(ii) + intSize + CInt(CDbl(strGazo_list(6, j)) * 0.494)) * sinKakudai, (CInt(CDbl(strGazo_list(3, j)) * 0.494) - intSize * 2) * sinKakudai, (CInt(CDbl(strGazo_list(4, j)) * 0.494) - intSize * 2) * sinKakudai)
                                 Else
-                                    e.Graphics.DrawImage(bmp_, (f_jYunX(ii) + intSize) * sinKakudai, (f_jYunY(ii) + intSize) * sinKakudai, (516 - intSize * 2) * sinKakudai, (380 - intSize * 2) * sinKakudai)
+                                    e.Graphics.DrawImage(gazoBmp, (f_jYunX(ii) + intSize) * sinKakudai, (f_jYunY(ii) + intSize) * sinKakudai, (516 - intSize * 2) * sinKakudai, (380 - intSize * 2) * sinKakudai)
                                 End If
-                                bmp_.Dispose()
+                                gazoBmp.Dispose()
                             End If
                             '枠の設定(No.3)
                             If waku_Name = "枠なし_99" Then
                             ElseIf waku_Name.StartsWith("w") Then
-                                Dim bx_ As New Bitmap(getImage(waku_Name))
-                                e.Graphics.DrawImage(bx_, f_jYunX(ii) * sinKakudai, f_jYunY(ii) * sinKakudai, 516 * sinKakudai, 380 * sinKakudai)
-                                bx_.Dispose()
+                                Dim wakuBmp As New Bitmap(getImage(waku_Name))
+                                e.Graphics.DrawImage(wakuBmp, f_jYunX(ii) * sinKakudai, f_jYunY(ii) * sinKakudai, 516 * sinKakudai, 380 * sinKakudai)
+                                wakuBmp.Dispose()
                             Else
-                                Dim bx_ As New Bitmap(waku_Name)
-                                e.Graphics.DrawImage(bx_, f_jYunX(ii) * sinKakudai, f_jYunY(ii) * sinKakudai, 516 * sinKakudai, 380 * sinKakudai)
-                                bx_.Dispose()
+                                Dim wakuBmp As New Bitmap(waku_Name)
+                                e.Graphics.DrawImage(wakuBmp, f_jYunX(ii) * sinKakudai, f_jYunY(ii) * sinKakudai, 516 * sinKakudai, 380 * sinKakudai)
+                                wakuBmp.Dispose()
                             End If
 
                             If CheckBox1.Checked = True Then
@@ -342,26 +342,26 @@ Partial Public Class Form1
                         ' 配列の各要素に対して繰り返す
                         If CInt(strGazo_list(2, i)) - a_temp = CInt(strGazo_list(2, j)) Then
                             If System.IO.File.Exists(d_Path + "\" + strGazo_list(0, j)) Then
-                                Dim bmp_ As New Bitmap(IO.Path.Combine(d_Path, strGazo_list(0, j)))
+                                Dim gazoBmp As New Bitmap(IO.Path.Combine(d_Path, strGazo_list(0, j)))
                                 If ghenkei_Flug = True Or (Single.Parse(strGazo_list(7, j)) > 1.65 OrElse Single.Parse(strGazo_list(7, j)) < 1.25) Then
                                     ' 0.354 maps the one-up measurements to the 368 by 272
                                     ' eight-up slot (768 × 0.354 ≈ 272).
-                                    e.Graphics.DrawImage(bmp_, (f_jYun8X(ii) + intSize + CInt(CDbl(strGazo_list(5, j)) * 0.354)) * sinKakudai, (f_jYun8Y(ii) + intSize + CInt(CDbl(strGazo_list(6, j)) * 0.354)) * sinKakudai, (CInt(CDbl(strGazo_list(3, j)) * 0.354) - intSize * 2) * sinKakudai, (CInt(CDbl(strGazo_list(4, j)) * 0.354) - intSize * 2) * sinKakudai)
+                                    e.Graphics.DrawImage(gazoBmp, (f_jYun8X(ii) + intSize + CInt(CDbl(strGazo_list(5, j)) * 0.354)) * sinKakudai, (f_jYun8Y(ii) + intSize + CInt(CDbl(strGazo_list(6, j)) * 0.354)) * sinKakudai, (CInt(CDbl(strGazo_list(3, j)) * 0.354) - intSize * 2) * sinKakudai, (CInt(CDbl(strGazo_list(4, j)) * 0.354) - intSize * 2) * sinKakudai)
                                 Else
-                                    e.Graphics.DrawImage(bmp_, (f_jYun8X(ii) + intSize) * sinKakudai, (f_jYun8Y(ii) + intSize) * sinKakudai, (368 - intSize * 2) * sinKakudai, (272 - intSize * 2) * sinKakudai)
+                                    e.Graphics.DrawImage(gazoBmp, (f_jYun8X(ii) + intSize) * sinKakudai, (f_jYun8Y(ii) + intSize) * sinKakudai, (368 - intSize * 2) * sinKakudai, (272 - intSize * 2) * sinKakudai)
                                 End If
-                                bmp_.Dispose()
+                                gazoBmp.Dispose()
                             End If
                             '枠の設定(No.3)
                             If waku_Name = "枠なし_99" Then
                             ElseIf waku_Name.StartsWith("w") Then
-                                Dim bx_ As New Bitmap(getImage(waku_Name))
-                                e.Graphics.DrawImage(bx_, f_jYun8X(ii) * sinKakudai, f_jYun8Y(ii) * sinKakudai, 368 * sinKakudai, 272 * sinKakudai)
-                                bx_.Dispose()
+                                Dim wakuBmp As New Bitmap(getImage(waku_Name))
+                                e.Graphics.DrawImage(wakuBmp, f_jYun8X(ii) * sinKakudai, f_jYun8Y(ii) * sinKakudai, 368 * sinKakudai, 272 * sinKakudai)
+                                wakuBmp.Dispose()
                             Else
-                                Dim bx_ As New Bitmap(waku_Name)
-                                e.Graphics.DrawImage(bx_, f_jYun8X(ii) * sinKakudai, f_jYun8Y(ii) * sinKakudai, 368 * sinKakudai, 272 * sinKakudai)
-                                bx_.Dispose()
+                                Dim wakuBmp As New Bitmap(waku_Name)
+                                e.Graphics.DrawImage(wakuBmp, f_jYun8X(ii) * sinKakudai, f_jYun8Y(ii) * sinKakudai, 368 * sinKakudai, 272 * sinKakudai)
+                                wakuBmp.Dispose()
                             End If
 
                             If CheckBox1.Checked = True Then

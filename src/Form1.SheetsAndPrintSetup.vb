@@ -467,10 +467,10 @@ Partial Public Class Form1
 
         Try
             '印刷の設定------------------------------------------------------------------
-            Dim tmpB As Boolean
-            tmpB = False
+            Dim yokoMuki As Boolean
+            yokoMuki = False
             If (RadioButton1.Checked Or RadioButton3.Checked Or RadioButton9.Checked) Then
-                tmpB = True
+                yokoMuki = True
             End If
 
 
@@ -492,7 +492,7 @@ Partial Public Class Form1
 
             With Me.PrintDocument1
                 ' Landscape is used for RadioButton1, RadioButton3 and RadioButton9.
-                .DefaultPageSettings.Landscape = tmpB
+                .DefaultPageSettings.Landscape = yokoMuki
                 ' With zero margins, MarginBounds covers the whole page.
                 .DefaultPageSettings.Margins.Left = 0
                 .DefaultPageSettings.Margins.Right = 0
@@ -544,13 +544,13 @@ Partial Public Class Form1
         count = 0 '各行のカウントを初期化
         Try
             '印刷の設定------------------------------------------------------------------
-            Dim tmpB As Boolean
+            Dim yokoMuki As Boolean
 
             Label13.Text = PrintDocument1.PrinterSettings.PrinterName
 
-            tmpB = False
+            yokoMuki = False
             If (RadioButton1.Checked Or RadioButton3.Checked Or RadioButton9.Checked) Then
-                tmpB = True
+                yokoMuki = True
             End If
 
             s_youshi()
@@ -562,7 +562,7 @@ Partial Public Class Form1
             End If
 
             With Me.PrintDocument1
-                .DefaultPageSettings.Landscape = tmpB
+                .DefaultPageSettings.Landscape = yokoMuki
                 .DefaultPageSettings.Margins.Left = 0
                 .DefaultPageSettings.Margins.Right = 0
                 .DefaultPageSettings.Margins.Top = 0
@@ -596,7 +596,7 @@ Partial Public Class Form1
         End Try
 
     End Sub
-    Private Sub S_youshi()
+    Private Sub s_youshi()
         Dim ps As PaperSize
         Dim pss As PaperSize
 

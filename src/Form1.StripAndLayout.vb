@@ -365,7 +365,7 @@ Partial Public Class Form1
         ' CheckedChanged also fires on the button being unchecked. This test limits the work to
         ' the newly selected layout.
         If RadioButton1.Checked = True Then
-            S_youshi()
+            s_youshi()
             s_Haichisample()
             Label8.Text = "用紙サイズ：A4横"
             ' toriSuu must be set before the redraws below, because the sheet grouping in
@@ -390,7 +390,7 @@ Partial Public Class Form1
 
     Private Sub RadioButton2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton2.CheckedChanged
         If RadioButton2.Checked = True Then
-            S_youshi()
+            s_youshi()
             s_Haichisample()
             Label8.Text = "用紙サイズ：A4縦"
             toriSuu = 2
@@ -410,7 +410,7 @@ Partial Public Class Form1
 
     Private Sub RadioButton3_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton3.CheckedChanged
         If RadioButton3.Checked = True Then
-            S_youshi()
+            s_youshi()
             s_Haichisample()
             Label8.Text = "用紙サイズ：A4横"
             toriSuu = 4
@@ -431,7 +431,7 @@ Partial Public Class Form1
 
     Private Sub RadioButton4_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton4.CheckedChanged
         If RadioButton4.Checked = True Then
-            S_youshi()
+            s_youshi()
             s_Haichisample()
             Label8.Text = "用紙サイズ：A4縦"
             toriSuu = 8
@@ -453,7 +453,7 @@ Partial Public Class Form1
 
     Private Sub RadioButton9_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton9.CheckedChanged
         If RadioButton9.Checked = True Then
-            S_youshi()
+            s_youshi()
             s_Haichisample()
             Label8.Text = "用紙サイズ：L判"
             toriSuu = 1

@@ -29,25 +29,25 @@ Public Class Form2
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
 
         '対象外を取得　複数選択可
-        Dim aa As String = ""
+        Dim sentaku As String = ""
         '選択したら
         For i As Integer = 0 To ListView1.SelectedItems.Count - 1
-            If aa <> "" Then
-                aa = aa & ","
+            If sentaku <> "" Then
+                sentaku = sentaku & ","
             End If
             ' Selected indices are joined with commas; the first of them is opened.
-            aa = aa & ListView1.SelectedIndices(i).ToString
+            sentaku = sentaku & ListView1.SelectedIndices(i).ToString
 
         Next
 
-        If aa = "" Then
+        If sentaku = "" Then
             MessageBox.Show("ファイルを選択してからボタンを押してください")
             Exit Sub
         End If
         '--------------------
 
         '起動と同じ処理（開けた時だけ保存先と保存フラグが変わる）
-        s_Fileopen(ListView1.Items(Short.Parse(aa.Split(","c)(0))).SubItems(1).Text)
+        s_Fileopen(ListView1.Items(Short.Parse(sentaku.Split(","c)(0))).SubItems(1).Text)
 
         Me.Close()
 
@@ -222,22 +222,22 @@ Shuuryou1:
             ' Deletion runs only while CheckBox1 is ticked; otherwise the button does nothing.
             If CheckBox1.Checked = True Then
                 '対象外を取得　複数選択可
-                Dim aa As String = ""
+                Dim sentaku As String = ""
                 '選択したら
                 For j As Integer = 0 To ListView1.SelectedItems.Count - 1
-                    If aa <> "" Then
-                        aa = aa & ","
+                    If sentaku <> "" Then
+                        sentaku = sentaku & ","
                     End If
-                    aa = aa & ListView1.SelectedIndices(j).ToString
+                    sentaku = sentaku & ListView1.SelectedIndices(j).ToString
 
                 Next
 
-                If aa = "" Then
+                If sentaku = "" Then
                     Exit Sub
                 End If
 
                 '-------ファイル削除---------------
-                For Each idx As String In aa.Split(","c)
+                For Each idx As String In sentaku.Split(","c)
                     System.IO.File.Delete(ListView1.Items(Short.Parse(idx)).SubItems(1).Text)
                 Next
 

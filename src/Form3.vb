@@ -45,9 +45,9 @@ Public Class Form3
     ''' 999 means no thumbnail is selected. Paint and delete check for exactly this value.
     ''' </summary>
     Dim sumX As Int16 = 999 'サムネイルFORMのCkick_X位置(サムネイル位置)
-    Dim p1_Ichix As Long
+    Dim p1_IchiX As Long
     Dim p1_IchiY As Long
-    Dim p2_Ichix As Long
+    Dim p2_IchiX As Long
     Dim p2_IchiY As Long
     Dim icon_onFL As Boolean '現在作業中のIconデータ有時True
     Dim moji_onFL As Boolean '現在作業中の文字データ有時True
@@ -66,7 +66,7 @@ Public Class Form3
 
 
     Private Sub PictureBox2_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox2.MouseMove
-        p2_Ichix = e.X
+        p2_IchiX = e.X
     End Sub
 
     Private Sub PictureBox2_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox2.MouseUp
@@ -75,7 +75,7 @@ Public Class Form3
 
             ' Thumbnails sit 70 pixels apart (KAKUDAI + 10), so integer division of the click X
             ' gives the column. For example, X = 150 gives 150 \ 70 = 2.
-            sumX = CShort(p2_Ichix \ (KAKUDAI + 10))
+            sumX = CShort(p2_IchiX \ (KAKUDAI + 10))
 
             If sumX > UBound(mySamunaile, 2) Then
                 Exit Sub
@@ -114,7 +114,7 @@ Public Class Form3
     ''' Rebuilds the thumbnail list and strip from every image file in the gazou folder. It restarts
     ''' at column 0, so entries for files deleted since the last build are dropped.
     ''' </summary>
-    Public Sub s_sumnaliMake()
+    Public Sub s_sumnailMake()
         Dim L_press As Integer = 0
         Dim myImage As Bitmap
         Dim myG As Graphics
@@ -204,7 +204,7 @@ Public Class Form3
 
         ReDim Preserve Me.strIcon(9, UBound(Me.strIcon, 2) + 1)
         strIcon(0, UBound(strIcon, 2)) = Me.mySamunaile(0, Me.sumX)
-        strIcon(1, UBound(strIcon, 2)) = CStr(Me.p1_Ichix)
+        strIcon(1, UBound(strIcon, 2)) = CStr(Me.p1_IchiX)
         strIcon(2, UBound(strIcon, 2)) = CStr(Me.p1_IchiY)
         strIcon(3, UBound(strIcon, 2)) = CStr(Me.icon_Kakudai)
         strIcon(4, UBound(strIcon, 2)) = CStr(Me.Gazo_kakudai)
@@ -227,7 +227,7 @@ Public Class Form3
 
         ReDim Preserve Me.strMoji(12, UBound(Me.strMoji, 2) + 1)
         strMoji(0, UBound(strMoji, 2)) = Me.TextBox2.Text
-        strMoji(1, UBound(strMoji, 2)) = CStr(Me.p1_Ichix)
+        strMoji(1, UBound(strMoji, 2)) = CStr(Me.p1_IchiX)
         strMoji(2, UBound(strMoji, 2)) = CStr(Me.p1_IchiY)
         strMoji(3, UBound(strMoji, 2)) = Me.ComboBox2.Text
         strMoji(4, UBound(strMoji, 2)) = Me.ComboBox3.Text
@@ -260,9 +260,9 @@ Public Class Form3
         ' last tracked position, not the MouseUp arguments.
         If CheckBox1.Checked OrElse CheckBox2.Checked OrElse CheckBox8.Checked Then
 
-            Me.p1_Ichix = e.X
+            Me.p1_IchiX = e.X
             Me.p1_IchiY = e.Y
-            Me.Label8.Text = CStr(Me.p1_Ichix) & "/" & CStr(Me.p1_IchiY)
+            Me.Label8.Text = CStr(Me.p1_IchiX) & "/" & CStr(Me.p1_IchiY)
             PictureBox1.Invalidate()
 
         End If
@@ -279,8 +279,8 @@ Public Class Form3
                 For press As Integer = UBound(strIcon, 2) To 1 Step -1
                     ' The hit box is inset by 2 pixels on each side of the stored icon rectangle.
                     ' Icons already erased are skipped.
-                    If (CInt(strIcon(1, press)) + 2 < Me.p1_Ichix AndAlso ( _
-                        CInt(strIcon(1, press)) + CInt(strIcon(8, press)) - 2 > Me.p1_Ichix) AndAlso _
+                    If (CInt(strIcon(1, press)) + 2 < Me.p1_IchiX AndAlso ( _
+                        CInt(strIcon(1, press)) + CInt(strIcon(8, press)) - 2 > Me.p1_IchiX) AndAlso _
                          CInt(strIcon(2, press)) + 2 < Me.p1_IchiY AndAlso ( _
                         CInt(strIcon(2, press)) + CInt(strIcon(9, press)) - 2 > Me.p1_IchiY)) AndAlso CDbl(strIcon(5, press)) = 0 Then
                         ' The icon is only flagged, not removed, so the restore button can bring
@@ -319,8 +319,8 @@ Public Class Form3
                     If CBool(strMoji(11, press)) Then
                         ' For vertical text, lines run left to right and characters run downward,
                         ' so the two extents are swapped compared with horizontal text.
-                        If (CInt(strMoji(1, press)) + 5 < Me.p1_Ichix AndAlso ( _
-                            CInt(strMoji(1, press)) + (CInt(strMoji(4, press)) + 5) * lin_c > Me.p1_Ichix) AndAlso _
+                        If (CInt(strMoji(1, press)) + 5 < Me.p1_IchiX AndAlso ( _
+                            CInt(strMoji(1, press)) + (CInt(strMoji(4, press)) + 5) * lin_c > Me.p1_IchiX) AndAlso _
                              CInt(strMoji(2, press)) < Me.p1_IchiY AndAlso ( _
                             CInt(strMoji(2, press)) + buf_s * CInt(strMoji(4, press)) > Me.p1_IchiY)) AndAlso CDbl(strMoji(5, press)) = 0 Then
                             strMoji(5, press) = CStr(1)
@@ -330,8 +330,8 @@ Public Class Form3
                             Exit Sub
                         End If
                     Else
-                        If (CInt(strMoji(1, press)) < Me.p1_Ichix AndAlso ( _
-                            CInt(strMoji(1, press)) + buf_s * CInt(strMoji(4, press)) > Me.p1_Ichix) AndAlso _
+                        If (CInt(strMoji(1, press)) < Me.p1_IchiX AndAlso ( _
+                            CInt(strMoji(1, press)) + buf_s * CInt(strMoji(4, press)) > Me.p1_IchiX) AndAlso _
                              CInt(strMoji(2, press)) + 5 < Me.p1_IchiY AndAlso ( _
                             CInt(strMoji(2, press)) + (CInt(strMoji(4, press)) + 5) * lin_c > Me.p1_IchiY)) AndAlso CDbl(strMoji(5, press)) = 0 Then
                             strMoji(5, press) = CStr(1)
@@ -390,9 +390,9 @@ Public Class Form3
         End If
     End Sub
     Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
-        Dim abc As Long
-        abc = MessageBox.Show("全てのｱｲｺﾝ画像を削除しますがよろしいでしょうか？", "注意", MessageBoxButtons.YesNo)
-        If abc = DialogResult.Yes Then
+        Dim dig As Long
+        dig = MessageBox.Show("全てのｱｲｺﾝ画像を削除しますがよろしいでしょうか？", "注意", MessageBoxButtons.YesNo)
+        If dig = DialogResult.Yes Then
             ' Resets to the single dummy column. This also drops erase history, but intKeshi is
             ' not reset.
             ReDim Me.strIcon(9, 0)
@@ -400,9 +400,9 @@ Public Class Form3
         End If
     End Sub
     Private Sub Button12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button12.Click
-        Dim abc As Long
-        abc = MessageBox.Show("全ての文字を削除しますがよろしいでしょうか？", "注意", MessageBoxButtons.YesNo)
-        If abc = DialogResult.Yes Then
+        Dim dig As Long
+        dig = MessageBox.Show("全ての文字を削除しますがよろしいでしょうか？", "注意", MessageBoxButtons.YesNo)
+        If dig = DialogResult.Yes Then
             ReDim Me.strMoji(12, 0)
             s_Gazou()
         End If
@@ -414,7 +414,7 @@ Public Class Form3
             If Me.CheckBox4.Checked Then
                 Dim ss As String = "Iconの消ゴム"
                 Dim myFont As New Font("MS UI Gothic", 12, FontStyle.Bold Or FontStyle.Underline)
-                e.Graphics.DrawString(ss, myFont, Brushes.HotPink, CSng(p1_Ichix), CSng(p1_IchiY))
+                e.Graphics.DrawString(ss, myFont, Brushes.HotPink, CSng(p1_IchiX), CSng(p1_IchiY))
                 myFont.Dispose()
 
             Else
@@ -429,7 +429,7 @@ Public Class Form3
                 Me.icon_h = CInt(Baimp.Height * Me.icon_Kakudai * Me.Gazo_kakudai)
                 Dim bmp_x As New Bitmap(Baimp, Me.icon_w, Me.icon_h)
 
-                e.Graphics.DrawImage(bmp_x, CSng(p1_Ichix), CSng(p1_IchiY))
+                e.Graphics.DrawImage(bmp_x, CSng(p1_IchiX), CSng(p1_IchiY))
                 Baimp.Dispose()
                 bmp_x.Dispose()
             End If
@@ -439,13 +439,13 @@ Public Class Form3
             If Me.CheckBox9.Checked Then
                 Dim ss As String = "文字の消ゴム"
                 Dim myFont As New Font("MS UI Gothic", 12, FontStyle.Bold Or FontStyle.Underline)
-                e.Graphics.DrawString(ss, myFont, Brushes.HotPink, CSng(p1_Ichix), CSng(p1_IchiY))
+                e.Graphics.DrawString(ss, myFont, Brushes.HotPink, CSng(p1_IchiX), CSng(p1_IchiY))
                 myFont.Dispose()
 
             Else
                 If Me.TextBox2.Text = "" Then
                     Dim myFont As New Font("MS UI Gothic", 12, FontStyle.Bold Or FontStyle.Underline)
-                    e.Graphics.DrawString("注意：文字を入力してください", myFont, Brushes.HotPink, CSng(p1_Ichix), CSng(p1_IchiY))
+                    e.Graphics.DrawString("注意：文字を入力してください", myFont, Brushes.HotPink, CSng(p1_IchiX), CSng(p1_IchiY))
                     myFont.Dispose()
                 Else
 
@@ -463,10 +463,10 @@ Public Class Form3
                     If Me.CheckBox7.Checked Then
                         Dim StrFor As New StringFormat
                         StrFor.FormatFlags = StringFormatFlags.DirectionVertical
-                        e.Graphics.DrawString(Me.TextBox2.Text, myFont, FontBrush, CSng(p1_Ichix), CSng(p1_IchiY), StrFor)
+                        e.Graphics.DrawString(Me.TextBox2.Text, myFont, FontBrush, CSng(p1_IchiX), CSng(p1_IchiY), StrFor)
                         StrFor.Dispose()
                     Else
-                        e.Graphics.DrawString(Me.TextBox2.Text, myFont, FontBrush, CSng(p1_Ichix), CSng(p1_IchiY))
+                        e.Graphics.DrawString(Me.TextBox2.Text, myFont, FontBrush, CSng(p1_IchiX), CSng(p1_IchiY))
                     End If
 
                     myFont.Dispose()
@@ -570,7 +570,7 @@ Public Class Form3
         Me.s_Gazou() '元画像表示
         Me.saveName = Form1.GazosaveName
         ReDim Me.mySamunaile(2, 0)
-        Me.s_sumnaliMake()
+        Me.s_sumnailMake()
         ReDim strIcon(9, 0)
         ReDim strMoji(12, 0)
 
@@ -1103,11 +1103,11 @@ Public Class Form3
             End If
 
             If System.IO.File.Exists(Form1.myPath & "\gazou\" & Me.OpenFileDialog1.SafeFileName) Then
-                Dim abc As DialogResult
+                Dim dig As DialogResult
                 ' The overwrite question comes before the size check, so a file that is too large
                 ' is rejected even after the user agrees to overwrite.
-                abc = MessageBox.Show("同じファイル名があります。ファイルが書き換えられますがよろしいですか？", "注意", MessageBoxButtons.OKCancel)
-                If abc = DialogResult.Cancel Then
+                dig = MessageBox.Show("同じファイル名があります。ファイルが書き換えられますがよろしいですか？", "注意", MessageBoxButtons.OKCancel)
+                If dig = DialogResult.Cancel Then
                     Exit Sub
                 End If
             End If
@@ -1126,7 +1126,7 @@ Public Class Form3
             Exit Sub
         End If
         ' Rebuilds the strip so the imported file appears. Thumbnail positions may shift.
-        Me.s_sumnaliMake()
+        Me.s_sumnailMake()
     End Sub
 
     Private Sub ToolStripButton4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton4.Click
@@ -1135,9 +1135,9 @@ Public Class Form3
             Exit Sub
         End If
 
-        Dim abc As Long = MessageBox.Show(Dir(Me.mySamunaile(0, sumX)) & " の画像を削除しますがよろしいでしょうか？", " 削除", MessageBoxButtons.YesNo)
+        Dim dig As Long = MessageBox.Show(Dir(Me.mySamunaile(0, sumX)) & " の画像を削除しますがよろしいでしょうか？", " 削除", MessageBoxButtons.YesNo)
 
-        If abc = DialogResult.No Then
+        If dig = DialogResult.No Then
             Exit Sub
         End If
 
@@ -1161,7 +1161,7 @@ Public Class Form3
         ' rebuilt.
         Me.sumX = 999
         Me.icon_onFL = False
-        Me.s_sumnaliMake()
+        Me.s_sumnailMake()
     End Sub
 
     Private Sub ToolStripComboBox1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripComboBox1.Click
