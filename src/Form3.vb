@@ -412,9 +412,8 @@ Public Class Form3
         If Me.CheckBox2.Checked Then
 
             If Me.CheckBox4.Checked Then
-                Dim ss As String = "Iconの消ゴム"
                 Dim myFont As New Font("MS UI Gothic", 12, FontStyle.Bold Or FontStyle.Underline)
-                e.Graphics.DrawString(ss, myFont, Brushes.HotPink, CSng(p1_IchiX), CSng(p1_IchiY))
+                e.Graphics.DrawString("Iconの消ゴム", myFont, Brushes.HotPink, CSng(p1_IchiX), CSng(p1_IchiY))
                 myFont.Dispose()
 
             Else
@@ -437,9 +436,8 @@ Public Class Form3
         ElseIf Me.CheckBox8.Checked Then
 
             If Me.CheckBox9.Checked Then
-                Dim ss As String = "文字の消ゴム"
                 Dim myFont As New Font("MS UI Gothic", 12, FontStyle.Bold Or FontStyle.Underline)
-                e.Graphics.DrawString(ss, myFont, Brushes.HotPink, CSng(p1_IchiX), CSng(p1_IchiY))
+                e.Graphics.DrawString("文字の消ゴム", myFont, Brushes.HotPink, CSng(p1_IchiX), CSng(p1_IchiY))
                 myFont.Dispose()
 
             Else
@@ -794,13 +792,13 @@ Public Class Form3
 
                 My.Settings.gazo_save = System.IO.Path.GetDirectoryName(SaveFileDialog1.FileName)
 
-                Dim wW As Integer = Me.PictureBox1.Width
-                Dim Hh As Integer = Me.PictureBox1.Height
-                Dim bmp1 As Bitmap = New Bitmap(wW, Hh)
+                Dim w As Integer = Me.PictureBox1.Width
+                Dim h As Integer = Me.PictureBox1.Height
+                Dim bmp1 As Bitmap = New Bitmap(w, h)
 
                 ' DrawToBitmap renders the control through its Paint handler, so whatever
                 ' PictureBox1_Paint draws over the image at that moment is included.
-                Me.PictureBox1.DrawToBitmap(bmp1, New Rectangle(0, 0, wW, Hh))
+                Me.PictureBox1.DrawToBitmap(bmp1, New Rectangle(0, 0, w, h))
                 ' The file is written to a fixed file in the data folder first and then moved over
                 ' the chosen path. An existing file at that path is replaced.
                 bmp1.Save(IO.Path.Combine(Form1.myPath, "data", "bmp1.jpg"), System.Drawing.Imaging.ImageFormat.Jpeg)
